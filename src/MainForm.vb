@@ -1,0 +1,120 @@
+''' <summary>
+''' The program's one window. It holds the standard screen's controls; the carica_* loaders add the
+''' shared control arrays at Load. Every action is stored through registra, which memorizza reads
+''' back, and then entrata.ritorno lets the open screen answer it.
+''' </summary>
+Public Class MainForm
+    Inherits Form
+
+    Friend WithEvents inizio, rit, ok As New Button
+    Friend Button2 As New Button
+    Friend punti, esatt, val, esercit, conta_es, spieg, porta_cons As New Label
+    Friend t_spieg As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical}
+    Friend rtb As New RichTextBox With {.ReadOnly = True}
+    Friend rtbm As New RichTextBox
+    Friend curs As New PictureBox With {.BackColor = Color.Red, .Size = New Size(4, 30)}
+    Friend p As New PictureBox
+    Friend WithEvents temporizz2 As New Timer With {.Interval = 1500}
+
+    Public Sub New()
+        Text = "Math exercises"
+        BackColor = Color.LightSteelBlue
+        KeyPreview = True
+        For Each c As Control In {inizio, rit, ok, Button2, punti, esatt, val, esercit, conta_es, spieg, porta_cons, t_spieg, rtb, rtbm, curs, p}
+            c.Visible = False
+            Controls.Add(c)
+        Next
+        AcceptButton = ok
+    End Sub
+
+    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        entrata.partenza()
+    End Sub
+
+    ''' <summary>
+    ''' Stores one action in the positions memorizza reads, then hands it to the open screen.
+    ''' </summary>
+    Friend Sub registra(tipo As Object, Optional ogg As Object = Nothing, Optional evento As Object = Nothing,
+                        Optional tasto As Object = Nothing, Optional chiave As Object = Nothing, Optional punto As Object = Nothing)
+        Array.Clear(azione, 0, azione.Length)
+        azione(12) = tipo
+        azione(9) = ogg
+        azione(14) = evento
+        azione(8) = tasto
+        azione(16) = chiave
+        If punto IsNot Nothing Then
+            azione(10) = punto.X
+            azione(11) = punto.Y
+        End If
+        entrata.ritorno()
+    End Sub
+
+    Private Sub inizio_Click(sender As Object, e As EventArgs) Handles inizio.Click
+        registra("inizio")
+    End Sub
+
+    Private Sub ok_Click(sender As Object, e As EventArgs) Handles ok.Click
+        registra("ok", indice(ActiveControl))
+    End Sub
+
+    ' The index of a text box in its array (tt, t1_t ... t8_t), or 0.
+    Private Function indice(c As Control) As Integer
+        For Each arr As Array In {tt, t1_t, t2_t, t3_t, t4_t, t5_t, t6_t, t7_t, t8_t}
+            Dim i As Integer = Array.IndexOf(arr, c)
+            If i > 0 Then Return i
+        Next
+        Return 0
+    End Function
+
+    ' Return: from a lesson to the lesson menu, from the other screens to the start screen.
+    Private Sub rit_Click(sender As Object, e As EventArgs) Handles rit.Click
+        n_intervento = If(n_intervento > 0, 0, -1)
+        scarica_tutto()
+        entrata.comincia()
+    End Sub
+
+    Private Sub temporizz2_Tick(sender As Object, e As EventArgs) Handles temporizz2.Tick
+        esatt.Visible = False
+        temporizz2.Enabled = False
+    End Sub
+
+    ' A key typed anywhere: the control that has the focus, and the character. Enter belongs to ok.
+    Private Sub MainForm_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
+        If e.KeyChar = vbCr Then Exit Sub
+        registra("t", indice(ActiveControl), "keypress", Nothing, CStr(e.KeyChar))
+    End Sub
+
+    ' The loaders join these to the buttons of ct and the pictures of pt.
+    Friend Sub ct_MouseDown(sender As Object, e As MouseEventArgs)
+        registra("c", Array.IndexOf(ct, sender), "mousedown", e.Button)
+    End Sub
+
+    Friend Sub pt_MouseDown(sender As Object, e As MouseEventArgs)
+        registra("im", Array.IndexOf(pt, sender), "mousedown", e.Button, Nothing, PointToClient(Cursor.Position))
+    End Sub
+
+    Friend Sub pt_MouseMove(sender As Object, e As MouseEventArgs)
+        registra("im", Array.IndexOf(pt, sender), "mousemove", e.Button, Nothing, PointToClient(Cursor.Position))
+    End Sub
+
+    Friend Sub pt_MouseUp(sender As Object, e As MouseEventArgs)
+        registra("im", Array.IndexOf(pt, sender), "mouseup", e.Button, Nothing, PointToClient(Cursor.Position))
+    End Sub
+
+    Friend Sub pt_DoubleClick(sender As Object, e As EventArgs)
+        registra("im", Array.IndexOf(pt, sender), "dblclick", MouseButtons.Left, Nothing, PointToClient(Cursor.Position))
+    End Sub
+
+    ' Labels that lessons tag "marcato" (strips and boards): the pointer moving over them, a
+    ' button held or not, and a double click. The label under the pointer is the one stored, since the
+    ' one first pressed keeps the mouse while a button is held.
+    Friend Sub f_MouseMove(sender As Object, e As MouseEventArgs)
+        Dim sotto As Control = GetChildAtPoint(PointToClient(Cursor.Position), GetChildAtPointSkip.Invisible)
+        If sotto Is Nothing OrElse sotto.Tag <> "marcato" Then sotto = sender
+        If sotto.Tag = "marcato" Then registra("f", Controls.GetChildIndex(sotto), "mousemove", e.Button)
+    End Sub
+
+    Friend Sub f_DoubleClick(sender As Object, e As EventArgs)
+        If sender.Tag = "marcato" Then registra("f", Controls.GetChildIndex(sender), "dblclick", MouseButtons.Left)
+    End Sub
+End Class
