@@ -139,8 +139,8 @@ Module GameHelpers
     End Sub
 
     ''' <summary>
-    ''' Ends the item: on to the next item of the exercise, or to the next exercise, and the lesson
-    ''' builds it at once, as if "Start" had been pressed.
+    ''' Ends the item: on to the next item of the exercise, or to the next exercise, which the lesson
+    ''' builds at once, as on a click of "Start" (whether the item was ended by "Continue" or Enter).
     ''' </summary>
     Sub fine()
         ne += 1
@@ -152,6 +152,8 @@ Module GameHelpers
         sotto_sotto_es = 1
         MainForm.inizio.Text = "Start"
         If esercx > ult_eserc Then Exit Sub
+        Array.Clear(azione, 0, azione.Length)
+        azione(12) = "inizio"
         entrata.ritorno()
     End Sub
 End Module

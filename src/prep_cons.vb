@@ -8,4 +8,26 @@ Module prep_cons
         MainForm.porta_cons.BackColor = If(colore = 2, Color.PaleGreen, Color.DarkGray)
         MainForm.porta_cons.Visible = True
     End Sub
+
+    ''' <summary>
+    ''' The item's instruction in porta_cons and its explanation in t_spieg: the panel's height and
+    ''' font size, the explanation's font size, the colour of each (a QBColor number, drawn in its light
+    ''' shade so the text stays readable) and whether they show.
+    ''' </summary>
+    Sub p_cons8(testo, alt, car, car_spieg, colore, vis, spieg, Optional colore_spieg = 7)
+        With MainForm.porta_cons
+            .Text = testo
+            .Height = alt * rsh
+            .Font = New Font("arial", car * rsh, FontStyle.Bold)
+            .BackColor = ColorTranslator.FromOle(QBColor(colore Mod 8 + 8))
+            .Visible = vis
+            .BringToFront()
+        End With
+        With MainForm.t_spieg
+            .Text = spieg
+            .Font = New Font("arial", car_spieg * rsh, FontStyle.Bold)
+            .BackColor = ColorTranslator.FromOle(QBColor(colore_spieg Mod 8 + 8))
+            .Visible = vis
+        End With
+    End Sub
 End Module
