@@ -288,8 +288,8 @@ Module ExercisePresenter
 
 
         fonts = {New Font("arial", 8 * rsh, FontStyle.Bold),
-                "arial", 10 * rsh, FontStyle.Bold,
-                "arial", 24 * rsh, FontStyle.Bold}
+                New Font("arial", 10 * rsh, FontStyle.Bold),
+                New Font("arial", 24 * rsh, FontStyle.Bold)}
 
         Dim riduz, bordo
         riduz = {2}

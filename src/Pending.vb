@@ -86,13 +86,6 @@ Module ExerciseController
     End Sub
 End Module
 
-Module MultiplicationExercises3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner4
     Sub prep_int()
     End Sub
@@ -150,13 +143,6 @@ Module ExerciseModule3
 End Module
 
 Module ExerciseRunner5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module TimesTableExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -226,13 +212,6 @@ Module ExerciseScreen
     End Sub
 End Module
 
-Module ExerciseRunner10
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController3
     Sub prep_int()
     End Sub
@@ -290,13 +269,6 @@ Module ExerciseRunner12
 End Module
 
 Module ExerciseController4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module TimesTableExercises2
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -366,13 +338,6 @@ Module ExerciseController7
     End Sub
 End Module
 
-Module ExerciseController8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseScreens
     Sub prep_int()
     End Sub
@@ -430,13 +395,6 @@ Module ExerciseController10
 End Module
 
 Module ExerciseRunner17
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule11
     Sub prep_int()
     End Sub
     Sub ritorno_int()

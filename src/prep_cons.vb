@@ -1,4 +1,7 @@
 Module prep_cons
+    ' The light backgrounds p_cons8's colour numbers pick, readable under dark text.
+    Private ReadOnly colori_cons() As Color = {Color.Gainsboro, Color.LightYellow, Color.PaleGreen, Color.LightCyan, Color.MistyRose,
+                                               Color.Lavender, Color.Moccasin, Color.White, Color.LightGray, Color.LightBlue}
     ''' <summary>
     ''' Shows a message in porta_cons in place of the instruction; colore picks its background
     ''' (2 green, any other value the usual grey).
@@ -11,22 +14,22 @@ Module prep_cons
 
     ''' <summary>
     ''' The item's instruction in porta_cons and its explanation in t_spieg: the panel's height and
-    ''' font size, the explanation's font size, the colour of each (a QBColor number, drawn in its light
-    ''' shade so the text stays readable) and whether they show.
+    ''' font size, the explanation's font size, the background of each (a number 0 to 9 of
+    ''' colori_cons) and whether they show.
     ''' </summary>
     Sub p_cons8(testo, alt, car, car_spieg, colore, vis, spieg, Optional colore_spieg = 7)
         With MainForm.porta_cons
             .Text = testo
             .Height = alt * rsh
             .Font = New Font("arial", car * rsh, FontStyle.Bold)
-            .BackColor = ColorTranslator.FromOle(QBColor(colore Mod 8 + 8))
+            .BackColor = colori_cons(colore Mod 10)
             .Visible = vis
             .BringToFront()
         End With
         With MainForm.t_spieg
             .Text = spieg
             .Font = New Font("arial", car_spieg * rsh, FontStyle.Bold)
-            .BackColor = ColorTranslator.FromOle(QBColor(colore_spieg Mod 8 + 8))
+            .BackColor = colori_cons(colore_spieg Mod 10)
             .Visible = vis
         End With
     End Sub
