@@ -2,41 +2,6 @@
 ' "Until every module compiles"): entrata still calls their prep_int and ritorno_int, which do
 ' nothing here. Each issue that brings a module into the build deletes its placeholder.
 
-Module int_schede
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module int_istr
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ReviewIntervention
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ObjectivesIntervention
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module Intervention00
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner
     Sub prep_int()
     End Sub
