@@ -9,27 +9,6 @@ Module ExerciseRunner
     End Sub
 End Module
 
-Module ExerciseModule
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner2
     Sub prep_int()
     End Sub
@@ -318,27 +297,6 @@ Module ExerciseController9
 End Module
 
 Module AbacusLessonModule
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule10
     Sub prep_int()
     End Sub
     Sub ritorno_int()

@@ -2,6 +2,7 @@ Module prep_testo
     ' The explanations shown in t_spieg beside the exercises.
     Public spieg_iniz As String
     Public spieg_cal_vel As String
+    Public spieg_operaz, spieg_scrivi_tab_t_3, spieg_scrivi_tab_mezzo_t_6 As String
 
     ''' <summary>
     ''' Fills the explanation texts; entrata.inizializza calls it each time a screen opens.
@@ -15,5 +16,17 @@ Module prep_testo
                         "the numbers of the on-screen keyboard, and press 'Enter': a right result turns green and the " &
                         "next box opens; a wrong one costs a point and is cleared. The timer shows the seconds gone: " &
                         "finish the table within the time given, or it starts again from the first box and costs a point."
+        spieg_operaz = "To write on the grid, type the digits (or the signs) on the keyboard, one at a time: each goes " &
+                       "in the square where the red cursor stands, and the cursor then moves to the next square to " &
+                       "fill. Follow the steps written in the panel above. A wrong digit is not written and costs a " &
+                       "point: think again and type the right one. When the last digit is written, press 'Enter' or " &
+                       "the 'Continue' button."
+        spieg_scrivi_tab_t_3 = "Write each answer with the keyboard in its yellow tag, after the words it shows, and " &
+                               "press 'Enter': a right answer turns the tag green and the next tag opens; a wrong one " &
+                               "costs a point and is cleared, so write it again. To change tag, click on it."
+        spieg_scrivi_tab_mezzo_t_6 = "In each yellow tag the dots mark the place of the answer: they come already " &
+                                     "selected, so just type the answer and it takes their place, then press 'Enter'. " &
+                                     "A right answer turns the tag green and the next tag opens; a wrong one costs a " &
+                                     "point and the dots come back."
     End Sub
 End Module
