@@ -182,7 +182,7 @@ Module MultiplicationExercises5
                             ' Cell 4 held "(25x3)x10=" from ne = 1. It is recoloured and reused
                             ' here, so the answer below goes to the same position 4. 75 from the
                             ' grid times 10 gives "750".
-                            pt(4).BackColor = Color.Yellow 'rifaccio lo sfondo nuovo del secondo
+                            tt(4).BackColor = Color.Yellow 'rifaccio lo sfondo nuovo del secondo
                             attiva_scrivi.att_scrivi_tab_t_3({"750"}, {4}, tt, True)
                         End If
                     Case Is > 1
@@ -236,7 +236,7 @@ Module MultiplicationExercises5
                     Case 1 'primo sotto esercizio prima parte sempre uguale)
                         If GameHelpers.memorizza(, , , , , , , , , , , True) = "inizio" Then 'True quando devo scrivere sul tab 1.
                             prep_cons.p_cons8("Now mentally multiply the result by 10 and write it on the card. I remind you that to multiply by 10 you just need to add a zero.", 100, 16, 12, 1, True, prep_testo.spieg_scrivi_tab_t_3, 1)
-                            pt(4).BackColor = Color.Yellow 'rifaccio lo sfondo nuovo del secondo
+                            tt(4).BackColor = Color.Yellow 'rifaccio lo sfondo nuovo del secondo
                             ' 46x2 = 92 from the grid, times 10 gives "920".
                             attiva_scrivi.att_scrivi_tab_t_3({"920"}, {4}, tt, True)
                         End If
@@ -295,7 +295,7 @@ Module MultiplicationExercises5
                     Case 1 'primo sotto esercizio prima parte sempre uguale)
                         If GameHelpers.memorizza(, , , , , , , , , , , True) = "inizio" Then 'True quando devo scrivere sul tab 1.
                             prep_cons.p_cons8("Now mentally multiply the result by 10 and write it on the card. I remind you that to multiply by 10 you just need to add a zero.", 100, 16, 12, 1, True, prep_testo.spieg_scrivi_tab_t_3, 1)
-                            pt(4).BackColor = Color.Yellow 'rifaccio lo sfondo nuovo del secondo
+                            tt(4).BackColor = Color.Yellow 'rifaccio lo sfondo nuovo del secondo
                             ' 43x4 = 172 from the grid, times 10 gives "1720".
                             attiva_scrivi.att_scrivi_tab_t_3({"1720"}, {4}, tt, True)
                         End If

@@ -615,7 +615,7 @@ Module MultiplicationExercises6
 
                     ' The prompt refers to the yellow card, so this step sets card 4 to that
                     ' colour itself.
-                    pt(4).BackColor = Color.Yellow
+                    tt(4).BackColor = Color.Yellow
 
                     ' 910 = 700 + 210 = 35x26.
                     att_scrivi_tab_t_3({
@@ -801,7 +801,7 @@ Module MultiplicationExercises6
 
                     p_cons8("Now put the final result in the yellow card.", 100, 12, 12, 1, True, spieg_scrivi_tab_t_3, 1)
 
-                    pt(4).BackColor = Color.Yellow
+                    tt(4).BackColor = Color.Yellow
 
                     att_scrivi_tab_t_3({
                                 "672"

@@ -88,6 +88,7 @@ Partial Module attiva
         Next
         If op_scritte > UBound(op_attese) Then
             MainForm.curs.Visible = False
+            esatto()
             p_inizio(3, True)
         Else
             metti_cursore()

@@ -89,10 +89,10 @@ Partial Module attiva_scrivi
 
         tab_caselle(i).BackColor = Color.LightGreen
         tab_caselle(i).ReadOnly = True
+        esatto()
         For j = 1 To UBound(tab_caselle)
             Dim k As Integer = (i + j) Mod (UBound(tab_caselle) + 1)
             If Not tab_caselle(k).ReadOnly Then
-                esatto()
                 If tab_avanza Then apri_tab(k) Else tab_aperta = k
                 Exit Sub
             End If

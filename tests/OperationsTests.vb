@@ -41,4 +41,95 @@ Public Class OperationsTests
         Assert.Equal("End", f.inizio.Text)
         Assert.Equal("100", IO.File.ReadAllLines("voti.txt")(lezione - 1))
     End Sub
+
+    <Fact>
+    Sub A_carry_is_written_above_the_tens_and_added_to_them()
+        ' Lesson 3: 14 x 3 on a 5 x 5 grid; the square in column c, row r is op_t((r - 1) * 5 + c).
+        Dim f = apri(3)
+        f.inizio.PerformClick()
+        Assert.Equal("Continue", f.inizio.Text)
+        f.inizio.PerformClick()
+        digita(f, "2")
+        Assert.Equal("2", op_t(18).Text)
+        Assert.StartsWith("2. The ten", f.porta_cons.Text)
+        Assert.Equal(op_t(2).Left + 2, f.curs.Left)
+        digita(f, "1")
+        Assert.Equal("1", op_t(2).Text)
+        Assert.StartsWith("3. Now multiply the tens", f.porta_cons.Text)
+        digita(f, "4")
+        Assert.Equal("42", op_t(17).Text & op_t(18).Text)
+        Assert.False(f.curs.Visible)
+        Assert.Equal("Proceed", f.inizio.Text)
+        Assert.Equal("100", f.punti.Text)
+    End Sub
+
+    <Fact>
+    Sub A_wrong_digit_is_refused_where_it_is_typed_and_costs_a_point()
+        ' Lesson 4: 143 x 3; the units 3 x 3 = 9 go in column 4, row 4 of a 6 x 5 grid.
+        Dim f = apri(4)
+        f.inizio.PerformClick()
+        f.inizio.PerformClick()
+        digita(f, "8")
+        Assert.Equal("99", f.punti.Text)
+        Assert.Equal("Wrong", f.esatt.Text)
+        Assert.Equal("", op_t(22).Text)
+        Assert.Equal(op_t(22).Left + 2, f.curs.Left)
+        digita(f, "9")
+        Assert.Equal("9", op_t(22).Text)
+        Assert.StartsWith("2. Multiply the tens", f.porta_cons.Text)
+        Assert.Equal("99", f.punti.Text)
+    End Sub
+
+    <Fact>
+    Sub A_hidden_line_shows_once_the_rows_above_it_are_written()
+        ' Lesson 54, exercise 3: 236 x 25; the line over the sum shows after the two partial products.
+        Dim f = apri(54)
+        Do
+            f.inizio.PerformClick()
+            If esercx < 3 Then risolvi(f)
+        Loop Until esercx = 3 AndAlso ne = 2
+        Assert.True(lin_t(1).Visible)
+        Assert.False(lin_t(2).Visible)
+        digita(f, "0811-27")
+        Assert.False(lin_t(2).Visible)
+        digita(f, "4")
+        Assert.True(lin_t(2).Visible)
+        Assert.Equal("Perform the addition.", f.porta_cons.Text)
+    End Sub
+
+    <Fact>
+    Sub An_answer_tag_refuses_a_wrong_answer_and_takes_the_right_one()
+        ' Lesson 2: the answer goes after the question the tag shows.
+        Dim f = apri(2)
+        f.inizio.PerformClick()
+        Dim domanda = tt(1).Text
+        scrivi(f, tt(1), domanda & "13")
+        Assert.Equal("99", f.punti.Text)
+        Assert.Equal(domanda, tt(1).Text)
+        Assert.False(tt(1).ReadOnly)
+        scrivi(f, tt(1), domanda & "12")
+        Assert.Equal(Color.LightGreen, tt(1).BackColor)
+        Assert.True(tt(1).ReadOnly)
+        Assert.Same(tt(2), f.ActiveControl)
+        Assert.Equal(2, sotto_es)
+    End Sub
+
+    <Fact>
+    Sub An_answer_in_the_middle_of_a_tag_takes_the_place_of_its_dots()
+        ' Lesson 53, exercise 2, item 2: "(38x40)+(..)=" needs 38x2 in place of the dots.
+        Dim f = apri(53)
+        Do
+            f.inizio.PerformClick()
+            If esercx < 2 OrElse ne < 2 Then risolvi(f)
+        Loop Until esercx = 2 AndAlso ne = 2
+        Assert.Equal("(38x40)+(..)=", tt(10).Text)
+        Assert.Equal(9, tt(10).SelectionStart)
+        Assert.Equal(2, tt(10).SelectionLength)
+        scrivi(f, tt(10), "(38x40)+(38x2")
+        Assert.Equal("99", f.punti.Text)
+        Assert.Equal("(38x40)+(..)=", tt(10).Text)
+        scrivi(f, tt(10), "(38x40)+(38x2)=")
+        Assert.True(tt(10).ReadOnly)
+        Assert.Equal("99", f.punti.Text)
+    End Sub
 End Class
