@@ -84,6 +84,21 @@ Public Class MainForm
         registra("t", indice(ActiveControl), "keypress", Nothing, CStr(e.KeyChar))
     End Sub
 
+    ' Enter as on Windows, where it never gets this far: it presses the focused button ("Press 'Enter'
+    ' or the 'Continue' button"), and from a text box it presses ok. Mono hands it to the button or
+    ' to the multiline box, which drop it.
+    Private Sub MainForm_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        If TypeOf ActiveControl Is Button Then
+            CType(ActiveControl, Button).PerformClick()
+        ElseIf TypeOf ActiveControl Is TextBox AndAlso Not CType(ActiveControl, TextBox).AcceptsReturn Then
+            ok.PerformClick()
+        Else
+            Exit Sub
+        End If
+        e.SuppressKeyPress = True
+    End Sub
+
     ' The loaders join these to the buttons of ct and the pictures of pt.
     Friend Sub ct_MouseDown(sender As Object, e As MouseEventArgs)
         registra("c", Array.IndexOf(ct, sender), "mousedown", e.Button)

@@ -12,13 +12,14 @@ Partial Module attiva
     ''' The pupil writes on the grid of p_operaz, one character at a time, typed on the keyboard
     ''' where the red cursor (MainForm.curs) stands. The call at sotto_es 1 sets the item up: attese
     ''' the characters expected in writing order (digits, carries, "-", signs...), col and rig the
-    ''' column and row of each, linee the counts of written entries after which the grid's next
-    ''' hidden line shows, messaggi the step messages and passi the count after which each shows in
-    ''' the panel (0 never), ncol and nrig the grid's size, vis how many of its lines already show.
-    ''' Later calls (the lesson passes zeros or the same lists) take the next action: a key typed
-    ''' ("t", the character in position 16) that is the one expected is written and the cursor moves
-    ''' on; any other costs a point and is not written. The last entry ends the item (p_inizio(3));
-    ''' then "inizio" moves on with fine().
+    ''' column and row of each, ncol and nrig the grid's size, vis how many of its lines already show
+    ''' (p_operaz's last argument), linee(k) the count of entries after which line lin_t(vis + k + 1)
+    ''' shows, messaggi(k) a step message and passi(k) the count of entries after which it replaces
+    ''' the instruction in the panel (0: never). Later calls (the lesson passes zeros or the same
+    ''' lists, which are not read again) take the next action: a key typed ("t", the character in
+    ''' position 16) that is the one expected is written and the cursor moves on; any other costs a
+    ''' point and is not written. The last entry ends the item (p_inizio(3)); then "inizio" or Enter
+    ''' ("ok") moves on with fine().
     ''' </summary>
     Sub att_operaz(attese, col, rig, linee, messaggi, passi, ncol, nrig, vis)
         scrivi_griglia(attese, col, rig, linee, messaggi, passi, ncol, nrig, vis)
@@ -35,15 +36,21 @@ Partial Module attiva
     ''' <summary>
     ''' An item with nothing to answer (a drawing or an operation to look at): at sotto_es 1 the
     ''' button shows "Continue" at once (p_inizio(2), keeping the instruction in the panel); the next
-    ''' "inizio" moves on with fine().
+    ''' "inizio" or Enter ("ok") moves on with fine().
     ''' </summary>
     Sub att_niente()
         If sotto_es = 1 Then
             p_inizio(2, False)
             MainForm.esatt.Visible = False
-        ElseIf memorizza() = "inizio" Then
-            fine()
+        Else
+            avanti()
         End If
+    End Sub
+
+    ' On a finished item, "Continue" (inizio) or Enter (ok) moves on, unless the lesson is over.
+    Private Sub avanti()
+        Dim tipo = memorizza()
+        If (tipo = "inizio" OrElse tipo = "ok") AndAlso MainForm.inizio.Visible Then fine()
     End Sub
 
     Private Sub scrivi_griglia(attese, col, rig, linee, messaggi, passi, ncol, nrig, vis)
@@ -65,12 +72,11 @@ Partial Module attiva
             Exit Sub
         End If
 
-        Dim tipo = memorizza()
         If sotto_es = 3 Then
-            If tipo = "inizio" Then fine()
+            avanti()
             Exit Sub
         End If
-        If tipo <> "t" Then Exit Sub
+        If memorizza() <> "t" Then Exit Sub
         Dim tasto As String = memorizza(, , , , , , , , , , , , , , , True)
         If tasto = "" OrElse Char.IsControl(tasto, 0) Then Exit Sub
         If tasto <> op_attese(op_scritte) Then

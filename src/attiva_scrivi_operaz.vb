@@ -16,8 +16,8 @@ Partial Module attiva_scrivi
     ''' next tag); each answer is typed after the text its tag shows. Later calls (zeros or no
     ''' arguments) take the next action: "ok" (Enter) checks the tag that has the focus, or else the
     ''' open one. A right answer turns the tag green and locks it; a wrong one costs a point and the
-    ''' tag goes back to its text. All tags right end the item (p_inizio(3)); then "inizio" moves on
-    ''' with fine().
+    ''' tag goes back to its text. All tags right end the item (p_inizio(3)); then "inizio" or Enter
+    ''' ("ok") moves on with fine().
     ''' </summary>
     Sub att_scrivi_tab_t_3(Optional risposte As Object = Nothing, Optional posizioni As Object = Nothing,
                            Optional caselle As Object = Nothing, Optional avanza As Object = Nothing)
@@ -70,7 +70,7 @@ Partial Module attiva_scrivi
 
         Dim tipo = memorizza()
         If sotto_es = 3 Then
-            If tipo = "inizio" Then fine()
+            If (tipo = "inizio" OrElse tipo = "ok") AndAlso MainForm.inizio.Visible Then fine()
             Exit Sub
         End If
         If tipo <> "ok" Then Exit Sub
