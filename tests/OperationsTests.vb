@@ -7,6 +7,11 @@ Public Class OperationsTests
         Next
     End Sub
 
+    ' Presses a key as the keyboard does: through the form's KeyDown handler.
+    Private Sub premi(f As MainForm, tasto As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(tasto)})
+    End Sub
+
     ' Does the open item as a pupil who gets everything right: the expected entries on the grid,
     ' the answers in the tags, nothing where there is nothing to answer.
     Private Sub risolvi(f As MainForm)
@@ -131,5 +136,16 @@ Public Class OperationsTests
         scrivi(f, tt(10), "(38x40)+(38x2)=")
         Assert.True(tt(10).ReadOnly)
         Assert.Equal("99", f.punti.Text)
+    End Sub
+
+    <Fact>
+    Sub Enter_moves_on_from_an_item_with_nothing_to_answer()
+        ' Lesson 3 shows 14 x 3 first: "Press 'Enter' or the 'Continue' button to begin."
+        Dim f = apri(3)
+        f.inizio.PerformClick()
+        Assert.Same(f.inizio, f.ActiveControl)
+        premi(f, Keys.Enter)
+        Assert.Equal(2, ne)
+        Assert.True(f.curs.Visible)
     End Sub
 End Class
