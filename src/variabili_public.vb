@@ -25,7 +25,7 @@ Module variabili_public
     Public ct(80) As Button
     Public lt(70), l1_t(60), l2_t(100), l3_t(600), op_t(100), lin_t(30) As Label
     Public tt(30), t1_t(10), t2_t(10), t3_t(10), t4_t(10), t5_t(10), t6_t(10), t7_t(20), t8_t(10) As TextBox
-    Public pt(120), p1_t(10), p2_t(10), p3_t(50), mag_imm_picturebox(298), sch_ar(10), elliss_t(10) As PictureBox
+    Public pt(162), p1_t(10), p2_t(10), p3_t(50), mag_imm_picturebox(298), sch_ar(10), elliss_t(10) As PictureBox
     Public pat(10) As Panel
     Public st(20), s1_t(20) As Label
 End Module
