@@ -205,28 +205,28 @@ Module AbacusExercises
 
                             ' Cases 1 to 3 must pass the same id list, since any of them may be
                             ' the one that runs when the child moves beads. The check in case 4
-                            ' counts ids 10 to 55.
-                            Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 46, 47, 48, 49, 50, 51, 52, 53, 54, 55}
+                            ' counts ids 10 to 64.
+                            Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 55, 56, 57, 58, 59, 60, 61, 62, 63, 64}
                             attiva.att_spost_im(im)
                         End If
                     Case Is = 2
-                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 46, 47, 48, 49, 50, 51, 52, 53, 54, 55}
+                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 55, 56, 57, 58, 59, 60, 61, 62, 63, 64}
                         attiva.att_spost_im(im)
                     Case Is = 3
-                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 46, 47, 48, 49, 50, 51, 52, 53, 54, 55}
+                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 55, 56, 57, 58, 59, 60, 61, 62, 63, 64}
                         attiva.att_spost_im(im)
 
                     Case Is = 4
                         Dim uno_uno = GameHelpers.memorizza(uno_uno:=True)
                         If uno_uno = "ok" Then
                             Dim errore = False
-                            Dim a1 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(4), 10, 55)
-                            Dim a2 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(6), 10, 55)
+                            Dim a1 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(4), 10, 64)
+                            Dim a2 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(6), 10, 64)
                             ' This passes only when calc_quante_contr_in_conten, counting ids 10
-                            ' to 55, returns 15 for lt(4) and 6 for lt(6). The 6 is 13 units split
-                            ' in two, where 13 is the 3 units plus the exchanged ten; 1 unit is
-                            ' left as the remainder.
-                            If a1 = 15 And a2 = 6 Then errore = True
+                            ' to 64, returns 15 for lt(4) and for lt(6): the 9 empty places of each
+                            ' units compartment plus 6, that is 13 units split in two, where 13 is
+                            ' the 3 units plus the exchanged ten; 1 unit is left as the remainder.
+                            If a1 = 15 And a2 = 15 Then errore = True
                             If errore = False Then
                                 GameHelpers.errore()
                                 sotto_es = 2
@@ -547,26 +547,26 @@ Module AbacusExercises
                             prep_cons.p_cons8(t, 110, 14, 12, 9, True, sost, 1)
                             op_t(12).ForeColor = Color.Black
 
-                            Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 46, 47, 48, 49, 50, 51, 52, 53, 54, 55}
+                            Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 55, 56, 57, 58, 59, 60, 61, 62, 63, 64}
                             attiva.att_spost_im(im)
                         End If
                     Case Is = 2
-                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 46, 47, 48, 49, 50, 51, 52, 53, 54, 55}
+                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 55, 56, 57, 58, 59, 60, 61, 62, 63, 64}
                         attiva.att_spost_im(im)
                     Case Is = 3
-                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 46, 47, 48, 49, 50, 51, 52, 53, 54, 55}
+                        Dim im = {10, 11, 12, 13, 14, 15, 16, 17, 18, 55, 56, 57, 58, 59, 60, 61, 62, 63, 64}
                         attiva.att_spost_im(im)
 
                     Case Is = 4
                         Dim uno_uno = GameHelpers.memorizza(uno_uno:=True)
                         If uno_uno = "ok" Then
                             Dim errore = False
-                            Dim a1 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(4), 10, 55)
-                            Dim a2 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(6), 10, 55)
+                            Dim a1 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(4), 10, 64)
+                            Dim a2 = prep_blocch_abaco.calc_quante_contr_in_conten(pt, lt(6), 10, 64)
                             ' These are the same counts as in esercizio01. 73 also leaves one ten
                             ' and also has 3 units, so again 10 + 3 = 13, which gives 6 per side
                             ' and a remainder of 1.
-                            If a1 = 15 And a2 = 6 Then errore = True
+                            If a1 = 15 And a2 = 15 Then errore = True
                             If errore = False Then
                                 GameHelpers.errore()
                                 sotto_es = 2
