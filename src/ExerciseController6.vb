@@ -10,9 +10,9 @@ Module ExerciseController6
     ''' </summary>
     Private mv, mw, mx As Integer 'v = numero prima trovato; w = numero di carte girate e visualizzate in una sessione di scoperta; x = numero di prove
     ''' <summary>
-    ''' my, mz and na are used only by esercizio02, so the two trial exercises keep separate counts.
+    ''' m_y, mz and na are used only by esercizio02, so the two trial exercises keep separate counts.
     ''' </summary>
-    Private my, mz, na As Integer 'a ripetizione di quanto sopra
+    Private m_y, mz, na As Integer 'a ripetizione di quanto sopra
 
     ''' <summary>
     ''' Two cards. In stage 1 the pupil runs 24 shuffle, turn and record trials. In stage 2 the
@@ -31,8 +31,8 @@ Module ExerciseController6
                     Dim ccc2 = ""
                     p_cons8(ccc1, 120, 12, 12, 9, True, ccc2, 0)
                     'carte+++++++++++++++++++++++++++++++++++++++
-                    Dim pos_ini_x = 70
-                    Dim pos_ini_y = 310
+                    Dim pos_ini_x As Object = 70
+                    Dim pos_ini_y As Object = 310
                     Dim rapp_schema = 1.5
                     Dim col = 2
                     Dim riga = 1
@@ -292,8 +292,8 @@ Module ExerciseController6
                     Dim ccc2 = ""
                     p_cons8(ccc1, 120, 12, 12, 9, True, ccc2, 0)
                     'carte+++++++++++++++++++++++++++++++++++++++
-                    Dim pos_ini_x = 5
-                    Dim pos_ini_y = 270
+                    Dim pos_ini_x As Object = 5
+                    Dim pos_ini_y As Object = 270
                     Dim rapp_schema = 1.2
                     Dim col = 3
                     Dim riga = 2
@@ -340,7 +340,7 @@ Module ExerciseController6
                     p_l1_11(alt, largh, ccc, pos_ini_x, pos_ini_y, fnt, spess_bordo, lat_dx, col_ld, col_fondo1)
 
                     'reset
-                    my = 0 'v = numero prima trovato; w = numero di carte girate e visualizzate in una sessione di scoperta
+                    m_y = 0 'v = numero prima trovato; w = numero di carte girate e visualizzate in una sessione di scoperta
                     mz = 0
                     na = 0
                     ct(2).Enabled = False
@@ -387,7 +387,7 @@ Module ExerciseController6
                             If l1_t(44).text = 0 And mz = 0 Then p_cons1(ccc5)
                             pt(ch2).BringToFront()
                             mz = mz + 1
-                            If mz = 1 Then my = ch2 ' memorizzazione prima carta scoperta
+                            If mz = 1 Then m_y = ch2 ' memorizzazione prima carta scoperta
                             ' Record becomes available only after a shuffle and before the trial
                             ' is recorded.
                             If ct(1).Enabled = False Then ct(2).Enabled = True
@@ -410,12 +410,12 @@ Module ExerciseController6
                             ' Here card 1 is image 291 and card 4 is image 292, the same pictures
                             ' as card 2 and card 1 of the first exercise. The same picture
                             ' therefore always gets the same colour and row.
-                            If my = 1 Then
+                            If m_y = 1 Then
                                 ini = 1
                                 fin = 20
                                 col = Color.Red 'box sotto la carta
                             End If
-                            If my = 4 Then
+                            If m_y = 4 Then
                                 ini = 21
                                 fin = 40
                                 col = Color.Magenta 'box sotto la carta
@@ -430,7 +430,7 @@ Module ExerciseController6
                             End If
                             ' Only the king or the jester colours a box. Any other card still
                             ' counts as a trial at the increment below.
-                            If my = 1 Or my = 4 Then l1_t(ini + vv).BackColor = col
+                            If m_y = 1 Or m_y = 4 Then l1_t(ini + vv).BackColor = col
 
                             ' fine dell'identificazione+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
                             ct(2).Enabled = False
@@ -439,7 +439,7 @@ Module ExerciseController6
                             ' Counted for every card, including those that colour nothing.
                             na = na + 1
                             l1_t(44).text = na ' variabile personalizzata
-                            my = 0 'v = numero prima trovato; w = numero di carte girate e visualizzate in una sessione di scoperta
+                            m_y = 0 'v = numero prima trovato; w = numero di carte girate e visualizzate in una sessione di scoperta
                             mz = 0
 
                             ' After the 24th trial the step is handed to p_inizio with 3.
