@@ -14,9 +14,8 @@ Module prep_rtbox
             .SelectionStart = da
             .SelectionLength = .Find(segno_fine) - da
         End With
+        ' Shown before it takes the text: Mono drops the text's font sizes when a hidden box takes it.
         With MainForm.rtb
-            .Rtf = MainForm.rtbm.SelectedRtf
-            .SelectionLength = 0
             .Height = alt * rsh
             .Width = larg * rs
             .Left = posx * rs
@@ -25,6 +24,8 @@ Module prep_rtbox
             .Visible = True
             .Enabled = True
             .BringToFront()
+            .Rtf = MainForm.rtbm.SelectedRtf
+            .SelectionLength = 0
         End With
     End Sub
 
