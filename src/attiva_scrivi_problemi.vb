@@ -10,8 +10,9 @@ Partial Module attiva_scrivi
     ''' <summary>
     ''' The core the etich checkers share. Their first pass (sotto_es = 1, on "inizio") arms the item:
     ''' the accepted answers, the box (read-only: only accepted characters get in), the text kept
-    ''' before and after the writing; the box takes the focus and sotto_es becomes 2. Later passes
-    ''' read the stored action, whatever arguments the lesson repeats: a key ("t") is written if it
+    ''' before and after the writing; the box takes the focus, the button goes blank until the item
+    ''' ends (as on the grid and in the tags) and sotto_es becomes 2. Later passes read the stored
+    ''' action, whatever arguments the lesson repeats: a key ("t") is written if it
     ''' continues one of the answers, otherwise it is refused where it was typed and costs a point
     ''' (errore); spaces are free when etich_spazi; keys typed in another editable box are left to it.
     ''' "ok" with a whole answer written ends the item (the box turns green, p_inizio(3, messaggio)
@@ -30,6 +31,8 @@ Partial Module attiva_scrivi
         etich_spazi = spazi
         etich_messaggio = messaggio
         casella.ReadOnly = True
+        MainForm.inizio.Text = ""
+        MainForm.inizio.Enabled = False
         casella.Focus()
         casella.SelectionStart = Len(prima)
         sotto_es = 2
