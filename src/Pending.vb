@@ -16,20 +16,6 @@ Module ExerciseRunner2
     End Sub
 End Module
 
-Module ExerciseRunner3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner4
     Sub prep_int()
     End Sub
@@ -73,20 +59,6 @@ Module ArrayExercises
 End Module
 
 Module ExerciseModule2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner5
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -149,13 +121,6 @@ Module ExerciseRunner9
     End Sub
 End Module
 
-Module ExerciseScreen
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController3
     Sub prep_int()
     End Sub
@@ -199,20 +164,6 @@ Module ExerciseRunner11
 End Module
 
 Module ExerciseModule8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner12
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController4
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -275,13 +226,6 @@ Module ExerciseRunner15
     End Sub
 End Module
 
-Module ExerciseController7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseScreens
     Sub prep_int()
     End Sub
@@ -304,20 +248,6 @@ Module AbacusLessonModule
 End Module
 
 Module ExerciseRunner16
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController10
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner17
     Sub prep_int()
     End Sub
     Sub ritorno_int()
