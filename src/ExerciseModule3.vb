@@ -113,7 +113,7 @@ Module ExerciseModule3
                                 p_rtb(100, 560, 0, 80, Color.Yellow, "probl_09", "f.i.n.e.09")
                                 p_t2_7({200}, {40}, {1}, {450}, {Color.White}, {""}, 18)
                                 p_t_7({30}, {558}, {1}, {560}, {"Paolo and Giulio have a total of ....... stickers."}, 12, {Color.Yellow})
-                                p_t2_7({100}, {20}, {1, 1}, {430, 540}, {Color.LightCyan}, {"Operazione", "Risposta"}, 10)
+                                p_t2_7({100}, {20}, {1, 1}, {430, 540}, {Color.LightCyan}, {"Operation", "Answer"}, 10)
                                 att_niente()
                         End Select
                     Case > 1

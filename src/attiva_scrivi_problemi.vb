@@ -15,8 +15,8 @@ Partial Module attiva_scrivi
     ''' action, whatever arguments the lesson repeats: a key ("t") is written if it
     ''' continues one of the answers, otherwise it is refused where it was typed and costs a point
     ''' (errore); spaces are free when etich_spazi; keys typed in another editable box are left to it.
-    ''' "ok" with a whole answer written ends the item (the box turns green, p_inizio(3, messaggio)
-    ''' shows Exact and Continue/Proceed/End), with anything else it costs a point. The next
+    ''' "ok" with a whole answer written ends the item (the box turns green, esatto shows Exact in
+    ''' green, p_inizio(3, messaggio) Continue/Proceed/End), with anything else it costs a point. The next
     ''' "inizio" goes on to the next item (fine).
     ''' </summary>
     Sub etich_arma(risposte, casella, prima, dopo, spazi, messaggio)
@@ -60,6 +60,7 @@ Partial Module attiva_scrivi
                 If sotto_es <> 2 Then Exit Sub
                 If etich_risposte.Contains(etich_senza_spazi(etich_scritto)) Then
                     etich_casella.BackColor = Color.LightGreen
+                    esatto()
                     p_inizio(3, etich_messaggio)
                 Else
                     errore()
