@@ -87,6 +87,7 @@ Public Class WordProblemsTests
         Assert.Equal("Wrong", f.esatt.Text)
         f.ok.PerformClick()
         Assert.Equal(Color.LightGreen, tt(2).BackColor)
+        Assert.Equal(Color.LightGreen, f.esatt.BackColor)
         Assert.Equal("Continue", f.inizio.Text)
         Assert.Equal("99", f.punti.Text)
     End Sub
