@@ -4,6 +4,7 @@ Module prep_testo
     Public spieg_cal_vel As String
     Public spieg_operaz, spieg_scrivi_tab_t_3, spieg_scrivi_tab_mezzo_t_6 As String
     Public spieg_graf_ok, spieg_spost_im_ins1_ok As String
+    Public spieg_spost_im As String
 
     ''' <summary>
     ''' Fills the explanation texts; entrata.inizializza calls it each time a screen opens.
@@ -38,5 +39,9 @@ Module prep_testo
                                  "inside the boundary of its set: a picture that belongs to both sets goes where the two " &
                                  "boundaries overlap (the intersection), one that belongs to neither stays outside. When every " &
                                  "picture is in its place press 'Enter'. If one is in the wrong place you lose a point: move it and press 'Enter' again."
+        spieg_spost_im = "To move a picture or a sentence, point at it with the mouse, press the left button and keep it " &
+                         "pressed while you move the mouse: it follows the pointer. Release the button when it is in the " &
+                         "right place. You can move each one again as often as you like. When everything is in its place, " &
+                         "press 'Enter': if something is in the wrong place you lose a point and can move it again."
     End Sub
 End Module
