@@ -72,12 +72,6 @@ Module ArrayExercises
     End Sub
 End Module
 
-Module ExerciseModule2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
 
 Module ExerciseModule3
     Sub prep_int()

@@ -71,7 +71,7 @@ Public Class MovesTests
 
     ' The pupil presses the left button on control c, moves the pointer so that c's centre comes to
     ' (x, y) on the form, and releases it; the lesson's step runs after each action.
-    Private Sub trascina(f As MainForm, c As Control, x As Integer, y As Integer, passo As Action)
+    Private Sub trascina(f As MainForm, c As Control, x As Integer, y As Integer, Optional passo As Action = Nothing)
         Dim giu, muovi, su As Action(Of Object, MouseEventArgs)
         If TypeOf c Is PictureBox Then
             giu = AddressOf f.pt_MouseDown : muovi = AddressOf f.pt_MouseMove : su = AddressOf f.pt_MouseUp
@@ -83,8 +83,46 @@ Public Class MovesTests
         For Each p In passi
             Cursor.Position = f.PointToScreen(p.Item1)
             p.Item2(c, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-            passo()
+            passo?.Invoke()
         Next
+    End Sub
+
+    ' Lesson 15 (ExerciseModule2): on each of the nf figures pt(1..nf) the pupil puts a piece of the
+    ' first group at (x1, y1) from its corner and one of the second group (k2 kinds) at (x2, y2), so that
+    ' every pair of kinds is dressed once; then answers the cards.
+    Private Sub combinazioni(f As MainForm, nf As Integer, k2 As Integer, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
+        For i = 0 To nf - 1
+            Dim figura = pt(i + 1), b = (i Mod k2) * (nf \ k2) + i \ k2 + 1
+            For Each m In {(pt(nf + i + 1), x1, y1), (pt(2 * nf + b), x2, y2)}
+                trascina(f, m.Item1, figura.Left + CInt(m.Item2) + m.Item1.Width \ 2, figura.Top + CInt(m.Item3) + m.Item1.Height \ 2)
+            Next
+        Next
+        f.ok.PerformClick()
+        Assert.Equal("Exact", f.esatt.Text)
+        f.inizio.PerformClick()
+    End Sub
+
+    <Fact>
+    Sub Lesson_15_dresses_every_combination_from_Start_to_End()
+        Dim f = apri(15)
+        f.Location = Point.Empty
+        f.inizio.PerformClick()
+        f.ok.PerformClick()
+        Assert.Equal("99", f.punti.Text)
+        Dim risposte = {New String() {"3", "2", "6"}, New String() {"3", "3", "2", "2", "6", "multiplication", "2=6"}, New String() {"4", "2", "8", "x2=8"}, New String() {"4", "3", "12", "x3=12"}}
+        Dim figure = {(6, 2, 30 * rs, 72 * rsh, 20 * rs, 22 * rsh), (6, 2, 33 * rs, 63 * rsh, 22 * rs, 19 * rsh), (8, 2, 8 * rs, 32 * rs, 0, 0), (12, 3, 0, 22 * rs, 5 * rs, 0)}
+        For es = 0 To 3
+            Assert.Equal(es + 1, esercx)
+            With figure(es)
+                combinazioni(f, .Item1, .Item2, .Item3, .Item4, .Item5, .Item6)
+            End With
+            For k = 0 To UBound(risposte(es))
+                scrivi(f, tt(k + 1), tt(k + 1).Text & risposte(es)(k))
+            Next
+            If es < 3 Then f.inizio.PerformClick()
+        Next
+        Assert.Equal("End", f.inizio.Text)
+        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(14))
     End Sub
 
     <Fact>
