@@ -233,13 +233,6 @@ Module ExerciseRunner10
     End Sub
 End Module
 
-Module ExerciseController3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule6
     Sub prep_int()
     End Sub
