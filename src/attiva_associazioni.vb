@@ -109,15 +109,16 @@ Partial Module attiva
         Return s >= 0 AndAlso Not ass_unito(Array.IndexOf(ass_riga, s))
     End Function
 
-    ' Marks the chosen item with a raised border, and the one chosen before as it was.
+    ' Marks the chosen item (a label's text turns red, a picture's ground gold) and unmarks the one
+    ' chosen before. Colours, not borders: a new border would make the label let go of the pointer.
     Private Sub scegli_ass(c As Control)
-        If ass_scelto IsNot Nothing Then bordo_ass(ass_scelto, If(TypeOf ass_scelto Is Label, BorderStyle.FixedSingle, BorderStyle.None))
+        If ass_scelto IsNot Nothing Then
+            If TypeOf ass_scelto Is Label Then ass_scelto.ForeColor = Color.Black Else ass_scelto.BackColor = Color.Transparent
+        End If
         ass_scelto = c
-        If c IsNot Nothing Then bordo_ass(c, BorderStyle.Fixed3D)
-    End Sub
-
-    Private Sub bordo_ass(c As Control, b As BorderStyle)
-        If TypeOf c Is Label Then CType(c, Label).BorderStyle = b Else CType(c, PictureBox).BorderStyle = b
+        If c IsNot Nothing Then
+            If TypeOf c Is Label Then c.ForeColor = Color.Red Else c.BackColor = Color.Gold
+        End If
     End Sub
 
     ' The left card beside which a dragged item was let go: the item's centre is left of where it

@@ -46,6 +46,7 @@ Module prep_ass
             p.Image = img
             p.SizeMode = PictureBoxSizeMode.StretchImage
             p.BorderStyle = BorderStyle.None
+            p.BackColor = Color.Transparent
             ass_destra.Add(p)
         Next
     End Sub
