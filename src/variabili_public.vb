@@ -9,7 +9,7 @@ Module variabili_public
 
     ' The exercise loop: items per exercise, the last exercise, the current exercise, item and
     ' step, and the ranges that ExercisePresenter.prep_intervento counts.
-    Public eserc(12), iniz(12), fin(12) As Integer
+    Public eserc(14), iniz(12), fin(12) As Integer
     Public ult_eserc, esercx, ne, sotto_es, sotto_sotto_es, numi As Integer
     Public num As Object
 
