@@ -68,7 +68,7 @@ Module ExerciseModule4
                         att_risposte_c({2, 3, 5}, True)
                     End If
                 Case Is > 1
-                    att_risposte_c({1}, True)
+                    att_risposte_c({2, 3, 5}, True)
             End Select
         End If
     End Sub
