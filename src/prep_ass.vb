@@ -5,10 +5,10 @@ Module prep_ass
     Public ass_destra As New List(Of Control)
 
     ''' <summary>
-    ''' Two columns of l2_t labels to join, one row per text: the left column at x, the right one
-    ''' dist further on, rows from y one step apart; the widths of the two columns, the height of a
-    ''' row's labels, the font size, the texts of each column and their background colours. The
-    ''' labels are tagged "ass", so a right-hand label can also be dragged.
+    ''' Two columns of l2_t labels to join, one row per text: the first left label at (x, y), the
+    ''' widths of the left and right labels, their height, the distance from the left column to the
+    ''' right one, the step between rows, the font size, the texts of each column and their
+    ''' background colours. The labels are tagged "ass", so a right-hand label can also be dragged.
     ''' </summary>
     Sub p_ass_vert_l2_12(x, y, larg1, larg2, alt, dist, passo, car, testi1, testi2, colori1, colori2)
         ass_sinistra.Clear()
@@ -23,11 +23,11 @@ Module prep_ass
     End Sub
 
     ''' <summary>
-    ''' A column of l2_t cards and a column of pictures to join, one row per card: the cards at x,
-    ''' rows from y one step apart, with their width and the pictures' column width, the row height,
-    ''' the pictures' column dist further on; each picture (mag_imm_picturebox number) at its own
-    ''' size times scala, centred in its cell of the row; the cards' font size, texts (a text may start
-    ''' with line feeds to sit lower) and background colours.
+    ''' A column of l2_t cards and a column of pictures to join, one row per card: the first card at
+    ''' (x, y), the cards' width, the width of the pictures' column, the cards' height, the distance
+    ''' from the cards to the pictures' column, the step between rows, the pictures' ratio (each
+    ''' mag_imm_picturebox picture at its own size times it, centred beside its card), the font size,
+    ''' the cards' texts (line feeds first make a text sit lower) and background colours.
     ''' </summary>
     Sub p_ass_vert_im_11(x, y, larg, larg_im, alt, dist, passo, scala, car, testi, immagini, colori)
         ass_sinistra.Clear()
