@@ -72,7 +72,6 @@ Module ArrayExercises
     End Sub
 End Module
 
-
 Module ExerciseModule3
     Sub prep_int()
     End Sub
@@ -144,13 +143,6 @@ Module ExerciseRunner9
 End Module
 
 Module ExerciseScreen
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController3
     Sub prep_int()
     End Sub
     Sub ritorno_int()

@@ -2,9 +2,11 @@ Module prep_testo
     ' The explanations shown in t_spieg beside the exercises.
     Public spieg_iniz As String
     Public spieg_cal_vel As String
-    Public spieg_operaz, spieg_scrivi_tab_t_3, spieg_scrivi_tab_mezzo_t_6 As String
+    Public spieg_operaz, spieg_scrivi_tab_t_3 As String
+    Public spieg_scrivi_tab_mezzo_t_6 As Object
     Public spieg_graf_ok, spieg_spost_im_ins1_ok As String
     Public spieg_spost_im As String
+    Public spieg_ass_im As String
 
     ''' <summary>
     ''' Fills the explanation texts; entrata.inizializza calls it each time a screen opens.
@@ -43,5 +45,10 @@ Module prep_testo
                          "pressed while you move the mouse: it follows the pointer. Release the button when it is in the " &
                          "right place. You can move each one again as often as you like. When everything is in its place, " &
                          "press 'Enter': if something is in the wrong place you lose a point and can move it again."
+        spieg_ass_im = "To join two items, click an item of the right-hand column (a card or a picture) and then the " &
+                       "card of the left-hand column that goes with it, or the other way round; you can also drag the " &
+                       "right-hand item next to its card and let it go. If the join is right, the item moves beside its " &
+                       "card and a line joins them; if it is wrong, you lose a point and can try again. When every item " &
+                       "is joined, 'Exact' appears."
     End Sub
 End Module
