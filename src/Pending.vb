@@ -30,20 +30,6 @@ Module ExerciseController
     End Sub
 End Module
 
-Module ExerciseRunner4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module UnitExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ArithmeticExercises
     Sub prep_int()
     End Sub
@@ -205,13 +191,6 @@ Module ExerciseController4
     End Sub
 End Module
 
-Module ExerciseRunner13
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController5
     Sub prep_int()
     End Sub
@@ -268,13 +247,6 @@ Module ExerciseController7
     End Sub
 End Module
 
-Module ExerciseScreens
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController9
     Sub prep_int()
     End Sub
@@ -304,13 +276,6 @@ Module ExerciseController10
 End Module
 
 Module ExerciseRunner17
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner18
     Sub prep_int()
     End Sub
     Sub ritorno_int()
