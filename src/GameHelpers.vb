@@ -140,8 +140,8 @@ Module GameHelpers
 
     ''' <summary>
     ''' Ends the item: on to the next item of the exercise (its screen stays, for the next item to build
-    ''' on), or to the next exercise, on a cleared screen; the lesson builds it at once, as on a click
-    ''' of "Start" (whether the item was ended by "Continue" or Enter).
+    ''' on), or to the next exercise, on a cleared screen, its problem text (rtb) hidden too; the lesson
+    ''' builds it at once, as on a click of "Start" (whether the item was ended by "Continue" or Enter).
     ''' </summary>
     Sub fine()
         ne += 1
@@ -149,6 +149,7 @@ Module GameHelpers
             esercx += 1
             ne = 1
             scarica_es()
+            MainForm.rtb.Visible = False
         End If
         sotto_es = 1
         sotto_sotto_es = 1
