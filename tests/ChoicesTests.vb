@@ -1,6 +1,5 @@
-' Choices and joins: lesson 29 from Start to End, and the rules att_risp.att_risposte_c and
-' attiva.att_ass_im rest on, played on a screen that no module answers (n_intervento -4), where
-' the test calls the builder and the checker as a lesson does.
+' Choices and joins: lesson 29 from Start to End (labels joined by clicks and by a drag, then
+' choice buttons). A wrong choice and a wrong join are in AssociationsTests.
 Public Class ChoicesTests
     Private Shared Sub premi_l2(f As MainForm, i As Integer, Optional evento As String = "down", Optional x As Integer = 5, Optional y As Integer = 5)
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
@@ -16,14 +15,6 @@ Public Class ChoicesTests
         premi_l2(f, d)
         premi_l2(f, s)
     End Sub
-
-    Private Shared Function scena() As MainForm
-        Dim f = apri(-4)
-        eserc(1) = 1 : eserc(2) = 1
-        ult_eserc = 2 : esercx = 1 : ne = 1 : sotto_es = 1 : sotto_sotto_es = 1
-        ExercisePresenter.prep_intervento()
-        Return f
-    End Function
 
     <Fact>
     Sub Lesson_29_joins_and_choices_run_from_Start_to_End()
@@ -63,59 +54,5 @@ Public Class ChoicesTests
         Next
         Assert.Equal("End", f.inizio.Text)
         Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(28))
-    End Sub
-
-    <Fact>
-    Sub A_wrong_button_costs_a_point_and_the_right_ones_end_the_item()
-        Dim f = scena()
-        Dim risposte = {"Yes, because they are balanced", "No", "One gram", "One decagram", "One gram", "One decagram", "10", "100"}
-        p_c_6({30}, {250}, calc_posx(5, 270, 4, 2), calc_posy(365, 65, 4, 2), 12, risposte)
-        att_risp.att_risposte_c({1, 4, 5, 7}, True)
-        ' Later calls pass 0, 0 as ExerciseScreens does: the key given at first stays.
-        For Each b In {2, 1, 4, 5, 1}
-            clic_ct(f, b)
-            att_risp.att_risposte_c(0, 0)
-        Next
-        Assert.Equal("99", f.punti.Text)
-        Assert.Equal(Color.Salmon, ct(2).BackColor)
-        Assert.Equal(Color.LightGreen, ct(4).BackColor)
-        Assert.Equal("Start", f.inizio.Text)
-        clic_ct(f, 7)
-        att_risp.att_risposte_c(0, 0)
-        Assert.Equal("Exact", f.esatt.Text)
-        Assert.Equal("Proceed", f.inizio.Text)
-        Assert.Equal("99", f.punti.Text)
-    End Sub
-
-    <Fact>
-    Sub A_wrong_join_costs_a_point_and_a_right_one_is_drawn()
-        Dim f = scena()
-        p_ass_vert_im_11(10, 75, 150, 200, 160, 390, 160, 0.6, 15, {vbLf + vbLf + "Kilogram", vbLf + vbLf + "Quintal", vbLf + vbLf + "Ton"}, {288, 289, 290}, {Color.Yellow})
-        attiva.att_ass_im({3, 2, 1}, True)
-        Dim dove = pt(1).Location
-        ' Picture 1 (pt 1) on card 1: wrong; then on card 3 (l2_t 3): right.
-        For Each passo In {Sub() f.pt_MouseDown(pt(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)),
-                           Sub() f.pt_MouseUp(pt(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)),
-                           Sub() premi_l2(f, 1),
-                           Sub() f.pt_MouseDown(pt(1), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)),
-                           Sub() premi_l2(f, 3)}
-            passo()
-            attiva.att_ass_im({3, 2, 1}, True)
-        Next
-        Assert.Equal("99", f.punti.Text)
-        Assert.Equal(dove.X, pt(1).Left)
-        Assert.Equal(l2_t(3).Top + (l2_t(3).Height - pt(1).Height) \ 2, pt(1).Top)
-        Assert.Equal(dove.Y, pt(3).Top)
-        Assert.True(lin_t(1).Visible)
-        Assert.Equal(l2_t(3).Right, lin_t(1).Left)
-        Assert.Equal(pt(1).Left, lin_t(1).Right)
-        For Each passo In {Sub() premi_l2(f, 2), Sub() f.pt_MouseDown(pt(2), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)),
-                           Sub() f.pt_MouseDown(pt(3), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)), Sub() premi_l2(f, 1)}
-            passo()
-            attiva.att_ass_im({3, 2, 1}, True)
-        Next
-        Assert.Equal("Exact", f.esatt.Text)
-        Assert.Equal("Proceed", f.inizio.Text)
-        Assert.Equal("99", f.punti.Text)
     End Sub
 End Class
