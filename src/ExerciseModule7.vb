@@ -12,11 +12,11 @@ Module ExerciseModule7
                     prep_cons.p_cons8(messaggio, 100, 14, 12, 0, True, spiegazione)
 
 
-                    Dim x = 1
-                    Dim y = 115
+                    Dim x As Object = 1
+                    Dim y As Object = 115
                     Dim lunghezza = 6
-                    Dim passox = 40
-                    Dim passoy = 550
+                    Dim passox As Object = 40
+                    Dim passoy As Object = 550
                     Dim altezza = 80
                     ' Must keep the same order as testo below: the first three strips are
                     ' described in full and the last three end with "...".
@@ -72,11 +72,11 @@ Module ExerciseModule7
                     Dim spiegazione = ""
                     prep_cons.p_cons8(messaggio, 110, 16, 12, 1, True, spiegazione)
 
-                    Dim x = 1
-                    Dim y = 115
+                    Dim x As Object = 1
+                    Dim y As Object = 115
                     Dim lunghezza = 6
-                    Dim passox = 40
-                    Dim passoy = 550
+                    Dim passox As Object = 40
+                    Dim passoy As Object = 550
                     Dim altezza = 80
                     Dim num_pezzi = {3, 4, 6, 8, 10, 5}
                     Dim num_pezzi_colorati = {1, 1, 1, 1, 1, 1}
@@ -123,11 +123,11 @@ Module ExerciseModule7
                     prep_cons.p_cons8(messaggio, 100, 14, 12, 0, True, spiegazione)
 
 
-                    Dim x = 1
-                    Dim y = 115
+                    Dim x As Object = 1
+                    Dim y As Object = 115
                     Dim lunghezza = 6
-                    Dim passox = 40
-                    Dim passoy = 550
+                    Dim passox As Object = 40
+                    Dim passoy As Object = 550
                     Dim altezza = 80
                     ' Each strip has one more part than in exercise 1, and exactly 2 are coloured,
                     ' to match the sentences below.
@@ -177,11 +177,11 @@ Module ExerciseModule7
                     Dim spiegazione = ""
                     prep_cons.p_cons8(messaggio, 110, 16, 12, 1, True, spiegazione)
 
-                    Dim x = 1
-                    Dim y = 115
+                    Dim x As Object = 1
+                    Dim y As Object = 115
                     Dim lunghezza = 6
-                    Dim passox = 40
-                    Dim passoy = 550
+                    Dim passox As Object = 40
+                    Dim passoy As Object = 550
                     Dim altezza = 80
                     ' Coloured counts are paired by index with num_pezzi; a count above its total
                     ' would not match any offered answer.
@@ -249,11 +249,11 @@ Module ExerciseModule7
                     prep_cons.p_cons8(messaggio, 110, 14, 12, 1, True, spiegazione)
 
 
-                    Dim x = 1
-                    Dim y = 115
+                    Dim x As Object = 1
+                    Dim y As Object = 115
                     Dim lunghezza = 6
-                    Dim passox = 40
-                    Dim passoy = 400
+                    Dim passox As Object = 40
+                    Dim passoy As Object = 400
                     Dim altezza = 80
                     ' Index 1 must match the example label t5, which shows "2 thirds".
                     Dim num_pezzi = {3, 4, 5, 6, 3, 4}
@@ -308,11 +308,11 @@ Module ExerciseModule7
                     prep_cons.p_cons8(messaggio, 110, 14, 12, 1, True, spiegazione)
 
 
-                    Dim x = 1
-                    Dim y = 115
+                    Dim x As Object = 1
+                    Dim y As Object = 115
                     Dim lunghezza = 6
-                    Dim passox = 40
-                    Dim passoy = 400
+                    Dim passox As Object = 40
+                    Dim passoy As Object = 400
                     Dim altezza = 80
                     ' Index 1 must match the example label t5, which shows "3 tenths".
                     Dim num_pezzi = {10, 8, 10, 7, 10, 4}

@@ -139,14 +139,16 @@ Module GameHelpers
     End Sub
 
     ''' <summary>
-    ''' Ends the item: on to the next item of the exercise, or to the next exercise, which the lesson
-    ''' builds at once, as on a click of "Start" (whether the item was ended by "Continue" or Enter).
+    ''' Ends the item: on to the next item of the exercise, or to the next exercise (on a cleared
+    ''' screen), which the lesson builds at once, as on a click of "Start" (whether the item was ended
+    ''' by "Continue" or Enter).
     ''' </summary>
     Sub fine()
         ne += 1
         If ne > eserc(esercx) Then
             esercx += 1
             ne = 1
+            scarica_es()
         End If
         sotto_es = 1
         sotto_sotto_es = 1

@@ -106,15 +106,34 @@ Public Class MainForm
     End Sub
 
     ' Labels that lessons tag "marcato" (strips and boards): the pointer moving over them, a
-    ' button held or not, and a double click. The label under the pointer is the one stored, since the
-    ' one first pressed keeps the mouse while a button is held.
+    ' button held or not, and a double click. The label stored is the one under the pointer, since the
+    ' one first pressed keeps the mouse while a button is held; and the lessons disable these labels,
+    ' so that over them the moves and double clicks reach the form itself, which hands them on here.
     Friend Sub f_MouseMove(sender As Object, e As MouseEventArgs)
-        Dim sotto As Control = GetChildAtPoint(PointToClient(Cursor.Position), GetChildAtPointSkip.Invisible)
-        If sotto Is Nothing OrElse sotto.Tag <> "marcato" Then sotto = sender
-        If sotto.Tag = "marcato" Then registra("f", Controls.GetChildIndex(sotto), "mousemove", e.Button)
+        Dim sotto As Control = marcato_sotto(sender, e)
+        If sotto IsNot Nothing Then registra("f", Controls.GetChildIndex(sotto), "mousemove", e.Button)
     End Sub
 
     Friend Sub f_DoubleClick(sender As Object, e As EventArgs)
-        If sender.Tag = "marcato" Then registra("f", Controls.GetChildIndex(sender), "dblclick", MouseButtons.Left)
+        Dim sotto As Control = marcato_sotto(sender, e)
+        If sotto IsNot Nothing Then registra("f", Controls.GetChildIndex(sotto), "dblclick", MouseButtons.Left)
     End Sub
+
+    Private Sub MainForm_MouseMove(sender As Object, e As MouseEventArgs) Handles MyBase.MouseMove
+        f_MouseMove(sender, e)
+    End Sub
+
+    Private Sub MainForm_DoubleClick(sender As Object, e As EventArgs) Handles MyBase.DoubleClick
+        f_DoubleClick(sender, e)
+    End Sub
+
+    ' The label tagged "marcato" at the event's point (or, with no point, the cursor's), or Nothing.
+    Private Function marcato_sotto(sender As Control, e As EventArgs) As Control
+        Dim punto As Point = PointToClient(Cursor.Position)
+        If TypeOf e Is MouseEventArgs Then punto = PointToClient(sender.PointToScreen(CType(e, MouseEventArgs).Location))
+        Dim sotto As Control = GetChildAtPoint(punto, GetChildAtPointSkip.Invisible)
+        If sotto IsNot Nothing AndAlso sotto.Tag = "marcato" Then Return sotto
+        If sender IsNot Me AndAlso sender.Tag = "marcato" AndAlso sender.Bounds.Contains(punto) Then Return sender
+        Return Nothing
+    End Function
 End Class

@@ -8,6 +8,7 @@ Module carica_l2_t
             Dim c As New Label With {.Name = "l2_t" & a, .Visible = False}
             AddHandler c.MouseMove, AddressOf MainForm.f_MouseMove
             AddHandler c.DoubleClick, AddressOf MainForm.f_DoubleClick
+            AddHandler c.MouseDown, AddressOf MainForm.l2_MouseDown
             MainForm.Controls.Add(c)
             l2_t(a) = c
         Next
