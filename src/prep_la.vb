@@ -23,11 +23,14 @@ Module prep_la
     End Sub
 
     ''' <summary>
-    ''' Labels of l2_t, one per text, after those the screen already shows.
+    ''' Labels of l2_t, one per text, after those the screen already shows, lying under the controls
+    ''' shown before them (as cards that the boxes and lines written on them stand on).
     ''' </summary>
     Sub p_l2(alt, larg, testi, posx, posy, fonts, riduz, bordo, sfondo, colore)
         For i = 0 To UBound(testi)
-            etichetta(l2_t(prossimo(l2_t)), i, alt, larg, testi, posx, posy, fonts, riduz, bordo, sfondo, colore)
+            Dim l As Label = l2_t(prossimo(l2_t))
+            etichetta(l, i, alt, larg, testi, posx, posy, fonts, riduz, bordo, sfondo, colore)
+            l.SendToBack()
         Next
     End Sub
 End Module
