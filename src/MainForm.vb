@@ -104,17 +104,36 @@ Public Class MainForm
         registra("c", Array.IndexOf(ct, sender), "mousedown", e.Button)
     End Sub
 
+    ' Where the last press on a picture was, and whether the pointer has left the drag rectangle
+    ' around it since. A picture's pointer moves and release are stored only in a drag: the pointer
+    ' passing over pictures, or a click (its release where it was pressed), is no action beyond the
+    ' press (lessons 44 and 51 refuse every other action while they wait for a click on a bead).
+    Private pt_premuto As Point
+    Private pt_trascina As Boolean
+
     Friend Sub pt_MouseDown(sender As Object, e As MouseEventArgs)
-        registra("im", Array.IndexOf(pt, sender), "mousedown", e.Button, Nothing, PointToClient(Cursor.Position))
+        pt_premuto = PointToClient(Cursor.Position)
+        pt_trascina = False
+        registra("im", Array.IndexOf(pt, sender), "mousedown", e.Button, Nothing, pt_premuto)
     End Sub
 
     Friend Sub pt_MouseMove(sender As Object, e As MouseEventArgs)
+        If e.Button = MouseButtons.None OrElse Not trascinamento() Then Exit Sub
         registra("im", Array.IndexOf(pt, sender), "mousemove", e.Button, Nothing, PointToClient(Cursor.Position))
     End Sub
 
     Friend Sub pt_MouseUp(sender As Object, e As MouseEventArgs)
+        If Not trascinamento() Then Exit Sub
         registra("im", Array.IndexOf(pt, sender), "mouseup", e.Button, Nothing, PointToClient(Cursor.Position))
     End Sub
+
+    ' Whether the press on a picture has become a drag: the pointer is, or has been, out of the
+    ' system's drag rectangle around the press.
+    Private Function trascinamento() As Boolean
+        Dim d = SystemInformation.DragSize
+        If Not pt_trascina Then pt_trascina = Not New Rectangle(pt_premuto.X - d.Width \ 2, pt_premuto.Y - d.Height \ 2, d.Width, d.Height).Contains(PointToClient(Cursor.Position))
+        Return pt_trascina
+    End Function
 
     Friend Sub pt_DoubleClick(sender As Object, e As EventArgs)
         registra("im", Array.IndexOf(pt, sender), "dblclick", MouseButtons.Left, Nothing, PointToClient(Cursor.Position))

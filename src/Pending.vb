@@ -241,20 +241,6 @@ Module ExerciseForm
     End Sub
 End Module
 
-Module ExerciseModule9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController6
     Sub prep_int()
     End Sub
@@ -284,13 +270,6 @@ Module ExerciseScreens
 End Module
 
 Module ExerciseController9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusLessonModule
     Sub prep_int()
     End Sub
     Sub ritorno_int()
