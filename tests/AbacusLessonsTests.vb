@@ -5,7 +5,7 @@ Public Class AbacusLessonsTests
     ' The digits still to type in the division on the grid.
     Private cifre As New Queue(Of String)
 
-    ' The pointer at p on the form, then a pointer action with the left button on picture c.
+    ' The pointer at p on the form, then a pointer action on picture c (the left button held).
     Private Sub mouse(f As MainForm, c As Control, p As Point, azione As Action(Of Object, MouseEventArgs), Optional tasto As MouseButtons = MouseButtons.Left)
         Cursor.Position = f.PointToScreen(p)
         azione(c, New MouseEventArgs(tasto, 1, 0, 0, 0))
