@@ -212,20 +212,6 @@ Module ExerciseForm
     End Sub
 End Module
 
-Module ExerciseModule9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController6
     Sub prep_int()
     End Sub
@@ -248,13 +234,6 @@ Module ExerciseController7
 End Module
 
 Module ExerciseController9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusLessonModule
     Sub prep_int()
     End Sub
     Sub ritorno_int()
