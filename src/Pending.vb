@@ -44,28 +44,7 @@ Module UnitExercises
     End Sub
 End Module
 
-Module ArithmeticExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ArrayExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -114,13 +93,6 @@ Module ExerciseRunner8
     End Sub
 End Module
 
-Module ExerciseModule4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule5
     Sub prep_int()
     End Sub
@@ -143,13 +115,6 @@ Module ExerciseRunner9
 End Module
 
 Module ExerciseScreen
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule6
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -212,13 +177,6 @@ Module ExerciseRunner13
     End Sub
 End Module
 
-Module ExerciseController5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner14
     Sub prep_int()
     End Sub
@@ -275,13 +233,6 @@ Module ExerciseScreens
     End Sub
 End Module
 
-Module ExerciseController9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module AbacusLessonModule
     Sub prep_int()
     End Sub
@@ -311,13 +262,6 @@ Module ExerciseRunner17
 End Module
 
 Module ExerciseRunner18
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MathExercises2
     Sub prep_int()
     End Sub
     Sub ritorno_int()
