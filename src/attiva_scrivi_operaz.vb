@@ -100,13 +100,14 @@ Partial Module attiva_scrivi
         p_inizio(3, True)
     End Sub
 
-    ' Whether tag i holds its answer between the text before the gap and the text after it.
+    ' Whether tag i holds its answer between the text before the gap and the text after it. Spaces
+    ' do not count: "30+9=39" answers "30 + 9 = 39".
     Private Function risposta_giusta(i As Integer) As Boolean
         Dim testo As String = tab_caselle(i).Text
         If Len(testo) < Len(tab_prima(i)) + Len(tab_dopo(i)) Then Return False
         If Not testo.StartsWith(tab_prima(i)) OrElse Not testo.EndsWith(tab_dopo(i)) Then Return False
-        Dim scritta As String = Trim(Mid(testo, Len(tab_prima(i)) + 1, Len(testo) - Len(tab_prima(i)) - Len(tab_dopo(i))))
-        Dim attesa As String = elem(tab_risposte, i)
+        Dim scritta As String = Mid(testo, Len(tab_prima(i)) + 1, Len(testo) - Len(tab_prima(i)) - Len(tab_dopo(i))).Replace(" ", "")
+        Dim attesa As String = CStr(elem(tab_risposte, i)).Replace(" ", "")
         If tab_maiuscole Then Return UCase(scritta) = UCase(attesa)
         Return scritta = attesa
     End Function
