@@ -57,6 +57,7 @@ Partial Module attiva_scrivi
                 If sotto_es <> 2 Then Exit Sub
                 If etich_risposte.Contains(etich_senza_spazi(etich_scritto)) Then
                     etich_casella.BackColor = Color.LightGreen
+                    esatto()
                     p_inizio(3, etich_messaggio)
                 Else
                     errore()
