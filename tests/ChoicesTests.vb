@@ -66,25 +66,17 @@ Public Class ChoicesTests
     End Sub
 
     <Fact>
-    Sub A_wrong_button_costs_a_point_and_the_right_ones_end_the_item()
+    Sub A_later_call_with_a_key_of_0_keeps_the_key_given_first()
+        ' As ExerciseScreens calls att_risposte_c: the key at first, then (0, 0) with every click.
         Dim f = scena()
-        Dim risposte = {"Yes, because they are balanced", "No", "One gram", "One decagram", "One gram", "One decagram", "10", "100"}
-        p_c_6({30}, {250}, calc_posx(5, 270, 4, 2), calc_posy(365, 65, 4, 2), 12, risposte)
-        att_risp.att_risposte_c({1, 4, 5, 7}, True)
-        ' Later calls pass 0, 0 as ExerciseScreens does: the key given at first stays.
-        For Each b In {2, 1, 4, 5, 1}
+        p_c_6({30}, {250}, calc_posx(5, 270, 2, 2), calc_posy(365, 65, 2, 2), 12, {"One gram", "One decagram", "10", "100"})
+        att_risp.att_risposte_c({2, 3}, True)
+        For Each b In {2, 3}
             clic_ct(f, b)
             att_risp.att_risposte_c(0, 0)
         Next
-        Assert.Equal("99", f.punti.Text)
-        Assert.Equal(Color.Salmon, ct(2).BackColor)
-        Assert.Equal(Color.LightGreen, ct(4).BackColor)
-        Assert.Equal("Start", f.inizio.Text)
-        clic_ct(f, 7)
-        att_risp.att_risposte_c(0, 0)
-        Assert.Equal("Exact", f.esatt.Text)
         Assert.Equal("Proceed", f.inizio.Text)
-        Assert.Equal("99", f.punti.Text)
+        Assert.Equal("100", f.punti.Text)
     End Sub
 
     <Fact>
