@@ -7,6 +7,7 @@ Module prep_testo
     Public spieg_graf_ok, spieg_spost_im_ins1_ok As String
     Public spieg_spost_im As String
     Public spieg_ass_im As String
+    Public spieg_ass As String
 
     ''' <summary>
     ''' Fills the explanation texts; entrata.inizializza calls it each time a screen opens.
@@ -50,5 +51,7 @@ Module prep_testo
                        "right-hand item next to its card and let it go. If the join is right, the item moves beside its " &
                        "card and a line joins them; if it is wrong, you lose a point and can try again. When every item " &
                        "is joined, 'Exact' appears."
+        spieg_ass = "To match the cards, press the left mouse button on a green card, keep it down while you move " &
+                    "the card next to the yellow card it goes with, then let the button go. Do the same with every green card."
     End Sub
 End Module
