@@ -30,28 +30,7 @@ Module ExerciseController
     End Sub
 End Module
 
-Module ArithmeticExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ArrayExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -100,13 +79,6 @@ Module ExerciseRunner8
     End Sub
 End Module
 
-Module ExerciseModule4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule5
     Sub prep_int()
     End Sub
@@ -129,13 +101,6 @@ Module ExerciseRunner9
 End Module
 
 Module ExerciseScreen
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule6
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -191,13 +156,6 @@ Module ExerciseController4
     End Sub
 End Module
 
-Module ExerciseController5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner14
     Sub prep_int()
     End Sub
@@ -233,13 +191,6 @@ Module ExerciseController7
     End Sub
 End Module
 
-Module ExerciseController9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner16
     Sub prep_int()
     End Sub
@@ -261,9 +212,3 @@ Module ExerciseRunner17
     End Sub
 End Module
 
-Module MathExercises2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module

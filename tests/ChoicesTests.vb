@@ -1,5 +1,6 @@
 ' Choices and joins: lesson 29 from Start to End (labels joined by clicks and by a drag, then
-' choice buttons). A wrong choice and a wrong join are in AssociationsTests.
+' choice buttons). AssociationsTests has a wrong choice, a wrong join, and lesson 49, whose later
+' calls of att_risposte_c pass a key of 0.
 Public Class ChoicesTests
     Private Shared Sub premi_l2(f As MainForm, i As Integer, Optional evento As String = "down", Optional x As Integer = 5, Optional y As Integer = 5)
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
