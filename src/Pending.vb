@@ -16,49 +16,7 @@ Module ExerciseRunner2
     End Sub
 End Module
 
-Module ExerciseRunner4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module UnitExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ArithmeticExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ArrayExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule2
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -93,13 +51,6 @@ Module ExerciseRunner8
     End Sub
 End Module
 
-Module ExerciseModule4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule5
     Sub prep_int()
     End Sub
@@ -115,20 +66,6 @@ Module FlowchartExercises
 End Module
 
 Module ExerciseRunner9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule6
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -170,20 +107,6 @@ Module ExerciseModule8
     End Sub
 End Module
 
-Module ExerciseRunner13
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner14
     Sub prep_int()
     End Sub
@@ -192,20 +115,6 @@ Module ExerciseRunner14
 End Module
 
 Module ExerciseForm
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -226,27 +135,6 @@ Module ExerciseRunner15
     End Sub
 End Module
 
-Module ExerciseScreens
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusLessonModule
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner16
     Sub prep_int()
     End Sub
@@ -254,16 +142,3 @@ Module ExerciseRunner16
     End Sub
 End Module
 
-Module ExerciseRunner18
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MathExercises2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
