@@ -197,9 +197,9 @@ Module ExerciseRunner2
                         If uno1 = "inizio" Then
                             ' spiegazione
                             If ne = 2 Then p_cons3("Represent all the data in the table. You must proceed in order, adjusting all the columns from left to right and pressing 'Enter' after each column.", spieg_graf_ok, 2)
-                            ' ne 2 to 6 picks 3, 5, 7, 9 and 11. These are the positions of "24",
-                            ' "12", "16", "20" and "10" in the table strings given to p_l, so the
-                            ' current sport's number is highlighted.
+                            ' ne 2 to 6 picks 3, 5, 7, 9 and 11. p_l fills lt from 1, so these are
+                            ' the labels "Soccer", "Volleyball", "Basketball", "Swimming" and
+                            ' "Athletics": the name of the sport whose column is raised is highlighted.
                             lt(Choose(ne - 1, 3, 5, 7, 9, 11)).ForeColor = Color.Cyan
 
                             ' The target passed is half the table value, so Soccer 24 becomes 12
