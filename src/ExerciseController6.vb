@@ -232,8 +232,8 @@ Module ExerciseController6
                     Dim ccc2 = spieg_scrivi_tab_mezzo_t_6
                     p_cons8(ccc1, 110, 12, 12, 9, True, ccc2, 2)
                     ' n1 and n2 are strings, so each + 1 converts to a number and back, leaving
-                    ' the tally as digits. With no coloured box the variable is never assigned.
-                    Dim n1, n2 As String ' riempimento tabella
+                    ' the tally as digits. With no coloured box the tally stays "0".
+                    Dim n1 As String = "0", n2 As String = "0" ' riempimento tabella
                     ' The answers are counted back from the box colours set during the trials, so
                     ' the pupil is checked against the tallies they recorded.
                     For a = 1 To 20 ' calcolo n. carte rosse in alto
@@ -469,7 +469,7 @@ Module ExerciseController6
                     Dim ccc1 = "Answer the questions on the cards."
                     Dim ccc2 = spieg_scrivi_tab_mezzo_t_6
                     p_cons8(ccc1, 110, 12, 12, 9, True, ccc2, 2)
-                    Dim n1, n2 As String ' riempimento tabella
+                    Dim n1 As String = "0", n2 As String = "0" ' riempimento tabella
                     For a = 1 To 20 ' calcolo n. carte rosse in alto
                         If l1_t(a).BackColor = Color.Red Then n1 = n1 + 1
                     Next a
