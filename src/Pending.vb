@@ -9,13 +9,6 @@ Module ExerciseRunner
     End Sub
 End Module
 
-Module ExerciseRunner2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner3
     Sub prep_int()
     End Sub
@@ -80,20 +73,6 @@ Module ExerciseModule3
 End Module
 
 Module ExerciseRunner5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseFlow
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -184,13 +163,6 @@ Module ExerciseRunner11
     End Sub
 End Module
 
-Module ExerciseModule8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner12
     Sub prep_int()
     End Sub
@@ -241,13 +213,6 @@ Module ExerciseModule9
 End Module
 
 Module AbacusExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController6
     Sub prep_int()
     End Sub
     Sub ritorno_int()
