@@ -157,10 +157,11 @@ Module prep_recip
         Return 0
     End Function
 
-    ' The container holds n pours: its liquid rises to n / capienza of its height.
+    ' The container holds n pours: its liquid rises to n / capienza of its height. The liquid is never
+    ' 0 high (at 0 Mono keeps the width the label had before, e.g. a smaller container's of an earlier exercise).
     Private Sub versa(n)
         versati = n
-        liquido.Height = colmo * n / capienza
+        liquido.Height = Math.Max(1, colmo * n / capienza)
         liquido.Top = fondo - liquido.Height
         liquido.Visible = n > 0
     End Sub
