@@ -104,32 +104,70 @@ Public Class MainForm
         registra("c", Array.IndexOf(ct, sender), "mousedown", e.Button)
     End Sub
 
+    ' Where the last press on a picture was, and whether the pointer has left the drag rectangle
+    ' around it since. A picture's pointer moves and release are stored only in a drag: the pointer
+    ' passing over pictures, or a click (its release where it was pressed), is no action beyond the
+    ' press (lessons 44 and 51 refuse every other action while they wait for a click on a bead).
+    Private pt_premuto As Point
+    Private pt_trascina As Boolean
+
     Friend Sub pt_MouseDown(sender As Object, e As MouseEventArgs)
-        registra("im", Array.IndexOf(pt, sender), "mousedown", e.Button, Nothing, PointToClient(Cursor.Position))
+        pt_premuto = PointToClient(Cursor.Position)
+        pt_trascina = False
+        registra("im", Array.IndexOf(pt, sender), "mousedown", e.Button, Nothing, pt_premuto)
     End Sub
 
     Friend Sub pt_MouseMove(sender As Object, e As MouseEventArgs)
+        If e.Button = MouseButtons.None OrElse Not trascinamento() Then Exit Sub
         registra("im", Array.IndexOf(pt, sender), "mousemove", e.Button, Nothing, PointToClient(Cursor.Position))
     End Sub
 
     Friend Sub pt_MouseUp(sender As Object, e As MouseEventArgs)
+        If Not trascinamento() Then Exit Sub
         registra("im", Array.IndexOf(pt, sender), "mouseup", e.Button, Nothing, PointToClient(Cursor.Position))
     End Sub
+
+    ' Whether the press on a picture has become a drag: the pointer is, or has been, out of the
+    ' system's drag rectangle around the press.
+    Private Function trascinamento() As Boolean
+        Dim d = SystemInformation.DragSize
+        If Not pt_trascina Then pt_trascina = Not New Rectangle(pt_premuto.X - d.Width \ 2, pt_premuto.Y - d.Height \ 2, d.Width, d.Height).Contains(PointToClient(Cursor.Position))
+        Return pt_trascina
+    End Function
 
     Friend Sub pt_DoubleClick(sender As Object, e As EventArgs)
         registra("im", Array.IndexOf(pt, sender), "dblclick", MouseButtons.Left, Nothing, PointToClient(Cursor.Position))
     End Sub
 
     ' Labels that lessons tag "marcato" (strips and boards): the pointer moving over them, a
-    ' button held or not, and a double click. The label under the pointer is the one stored, since the
-    ' one first pressed keeps the mouse while a button is held.
+    ' button held or not, and a double click. The label stored is the one under the pointer, since the
+    ' one first pressed keeps the mouse while a button is held; and the lessons disable these labels,
+    ' so that over them the moves and double clicks reach the form itself, which hands them on here.
     Friend Sub f_MouseMove(sender As Object, e As MouseEventArgs)
-        Dim sotto As Control = GetChildAtPoint(PointToClient(Cursor.Position), GetChildAtPointSkip.Invisible)
-        If sotto Is Nothing OrElse sotto.Tag <> "marcato" Then sotto = sender
-        If sotto.Tag = "marcato" Then registra("f", Controls.GetChildIndex(sotto), "mousemove", e.Button)
+        Dim sotto As Control = marcato_sotto(sender, e)
+        If sotto IsNot Nothing Then registra("f", Controls.GetChildIndex(sotto), "mousemove", e.Button)
     End Sub
 
     Friend Sub f_DoubleClick(sender As Object, e As EventArgs)
-        If sender.Tag = "marcato" Then registra("f", Controls.GetChildIndex(sender), "dblclick", MouseButtons.Left)
+        Dim sotto As Control = marcato_sotto(sender, e)
+        If sotto IsNot Nothing Then registra("f", Controls.GetChildIndex(sotto), "dblclick", MouseButtons.Left)
     End Sub
+
+    Private Sub MainForm_MouseMove(sender As Object, e As MouseEventArgs) Handles MyBase.MouseMove
+        f_MouseMove(sender, e)
+    End Sub
+
+    Private Sub MainForm_DoubleClick(sender As Object, e As EventArgs) Handles MyBase.DoubleClick
+        f_DoubleClick(sender, e)
+    End Sub
+
+    ' The label tagged "marcato" at the event's point (or, with no point, the cursor's), or Nothing.
+    Private Function marcato_sotto(sender As Control, e As EventArgs) As Control
+        Dim punto As Point = PointToClient(Cursor.Position)
+        If TypeOf e Is MouseEventArgs Then punto = PointToClient(sender.PointToScreen(CType(e, MouseEventArgs).Location))
+        Dim sotto As Control = GetChildAtPoint(punto, GetChildAtPointSkip.Invisible)
+        If sotto IsNot Nothing AndAlso sotto.Tag = "marcato" Then Return sotto
+        If sender IsNot Me AndAlso sender.Tag = "marcato" AndAlso sender.Bounds.Contains(punto) Then Return sender
+        Return Nothing
+    End Function
 End Class

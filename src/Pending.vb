@@ -37,28 +37,7 @@ Module UnitExercises
     End Sub
 End Module
 
-Module ArithmeticExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ArrayExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -93,13 +72,6 @@ Module ExerciseRunner8
     End Sub
 End Module
 
-Module ExerciseModule4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule5
     Sub prep_int()
     End Sub
@@ -122,13 +94,6 @@ Module ExerciseRunner9
 End Module
 
 Module ExerciseScreen
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule6
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -184,13 +149,6 @@ Module ExerciseRunner13
     End Sub
 End Module
 
-Module ExerciseController5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner14
     Sub prep_int()
     End Sub
@@ -199,20 +157,6 @@ Module ExerciseRunner14
 End Module
 
 Module ExerciseForm
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -234,20 +178,6 @@ Module ExerciseController7
 End Module
 
 Module ExerciseScreens
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusLessonModule
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -276,13 +206,6 @@ Module ExerciseRunner17
 End Module
 
 Module ExerciseRunner18
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MathExercises2
     Sub prep_int()
     End Sub
     Sub ritorno_int()
