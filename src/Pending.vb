@@ -9,28 +9,7 @@ Module ExerciseRunner
     End Sub
 End Module
 
-Module ExerciseRunner2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseFlow
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -100,13 +79,6 @@ Module ExerciseRunner11
     End Sub
 End Module
 
-Module ExerciseModule8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner14
     Sub prep_int()
     End Sub
@@ -115,13 +87,6 @@ Module ExerciseRunner14
 End Module
 
 Module ExerciseForm
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController6
     Sub prep_int()
     End Sub
     Sub ritorno_int()
