@@ -44,13 +44,6 @@ Module FlowchartExercises
     End Sub
 End Module
 
-Module ExerciseRunner9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule7
     Sub prep_int()
     End Sub
@@ -87,13 +80,6 @@ Module ExerciseRunner14
 End Module
 
 Module ExerciseForm
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner15
     Sub prep_int()
     End Sub
     Sub ritorno_int()
