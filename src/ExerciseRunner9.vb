@@ -60,8 +60,10 @@ Module ExerciseRunner9
                                 prep_cons.p_cons3(testo, spiega, 1)
                                 ' The division is written along row 2 from column 2: the dividend,
                                 ' ":", the divisor and "=". The quotient follows the "=" on the
-                                ' same row; a division draws no lines, so none shows (0).
-                                prep_operaz.p_operaz(300, 400, 30, 30, 9, 5, {"4", "8", ":", "4", "="}, {2, 3, 4, 5, 6}, {2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
+                                ' same row; a division draws no lines, so none shows (0). Nine
+                                ' columns hold a three-digit dividend and a two-digit quotient, so
+                                ' the grid starts at 250 to stay clear of the explanations.
+                                prep_operaz.p_operaz(250, 400, 30, 30, 9, 5, {"4", "8", ":", "4", "="}, {2, 3, 4, 5, 6}, {2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
                                 qualeo2 = "Write the result"
                                 ' 4 : 4 = 1 with nothing left, so 1 goes after the "=" in column 7; the 8
                                 ' brought down is written under the 8 of 48 (column 3, row 3); 8 : 4 = 2
@@ -173,7 +175,7 @@ Module ExerciseRunner9
                                 spiega = prep_testo.spieg_operaz
                                 prep_cons.p_cons3(testo, spiega, 1)
                                 ' The pupil writes the whole division here: the cells start empty.
-                                prep_operaz.p_operaz(300, 400, 30, 30, 9, 5, {"", "", "", "", ""}, {2, 3, 4, 5, 6}, {2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
+                                prep_operaz.p_operaz(250, 400, 30, 30, 9, 5, {"", "", "", "", ""}, {2, 3, 4, 5, 6}, {2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
                                 qualeo2 = "Write the result"
                                 ' The first five cells write 72 : 3 = on row 2. Then 7 : 3 = 2 (column 7)
                                 ' with 1 left, written under the 7 (column 2, row 3); the 2 brought down
@@ -276,7 +278,7 @@ Module ExerciseRunner9
                                 testo = "Carry out the operation on the grid (read the explanations beside it)."
                                 spiega = prep_testo.spieg_operaz
                                 prep_cons.p_cons3(testo, spiega, 1)
-                                prep_operaz.p_operaz(300, 400, 30, 30, 9, 5, {"8", "5", ":", "5", "="}, {2, 3, 4, 5, 6}, {2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
+                                prep_operaz.p_operaz(250, 400, 30, 30, 9, 5, {"8", "5", ":", "5", "="}, {2, 3, 4, 5, 6}, {2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
                                 qualeo2 = "Write the result"
                                 ' 8 : 5 = 1 (column 7) with 3 left, written under the 8; the 5 brought down
                                 ' beside it makes 35, and 35 : 5 = 7 goes in column 8.
@@ -378,7 +380,7 @@ Module ExerciseRunner9
                                 testo = "Carry out the operation on the grid (read the explanations beside it)."
                                 spiega = prep_testo.spieg_operaz
                                 prep_cons.p_cons3(testo, spiega, 1)
-                                prep_operaz.p_operaz(300, 400, 30, 30, 9, 5, {"1", "2", "8", ":", "4", "="}, {2, 3, 4, 5, 6, 7}, {2, 2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
+                                prep_operaz.p_operaz(250, 400, 30, 30, 9, 5, {"1", "2", "8", ":", "4", "="}, {2, 3, 4, 5, 6, 7}, {2, 2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
                                 qualeo2 = "Write the result"
                                 ' 1 is less than 4, so the first division is 12 : 4 = 3 (column 8) with
                                 ' nothing left; the 8 brought down goes under the 8 of 128 (column 4, row
@@ -481,7 +483,7 @@ Module ExerciseRunner9
                                 testo = "Carry out the operation on the grid (read the explanations beside it)."
                                 spiega = prep_testo.spieg_operaz
                                 prep_cons.p_cons3(testo, spiega, 1)
-                                prep_operaz.p_operaz(300, 400, 30, 30, 9, 5, {"1", "5", "6", ":", "6", "="}, {2, 3, 4, 5, 6, 7}, {2, 2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
+                                prep_operaz.p_operaz(250, 400, 30, 30, 9, 5, {"1", "5", "6", ":", "6", "="}, {2, 3, 4, 5, 6, 7}, {2, 2, 2, 2, 2, 2}, {2}, {4}, {3}, 18, 0)
                                 qualeo2 = "Write the result"
                                 ' 1 is less than 6, so 15 : 6 = 2 (column 8) with 3 left, written under the
                                 ' 5; the 6 brought down beside it makes 36, and 36 : 6 = 6 goes in column 9.
