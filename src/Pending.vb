@@ -2,13 +2,6 @@
 ' "Until every module compiles"): entrata still calls their prep_int and ritorno_int, which do
 ' nothing here. Each issue that brings a module into the build deletes its placeholder.
 
-Module ExerciseRunner
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner2
     Sub prep_int()
     End Sub
@@ -38,13 +31,6 @@ Module ExerciseRunner4
 End Module
 
 Module UnitExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController2
     Sub prep_int()
     End Sub
     Sub ritorno_int()
