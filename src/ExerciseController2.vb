@@ -11,7 +11,7 @@ Module ExerciseController2
                 If memorizza(, , , , , , , , , , , True) = "inizio" Then
                     scarica_es()
                     Dim tx
-                    If ne = 1 Then tx = "The DISTRIBUTIVE PROPERTY: to multiply a sum by a number, you can multiply each addend by the number and then add the products. So 16 x 4 = (10 + 6) x 4 = 10 x 4 + 6 x 4. Complete the cards."
+                    If ne = 1 Then tx = "The DISTRIBUTIVE PROPERTY: to multiply a sum by a number, you can multiply each addend by the number and then add the products. So 12 x 3 = (10 + 2) x 3 = 10 x 3 + 2 x 3. Complete the cards."
                     If ne > 1 Then tx = "Same work: multiply the tens and the units by the number, then add the products."
                     p_cons8(tx, 120, 12, 12, 1, True, spieg_scrivi_tab_mezzo_t_6, 1)
 
@@ -54,7 +54,7 @@ Module ExerciseController2
                 If memorizza(, , , , , , , , , , , True) = "inizio" Then
                     scarica_es()
                     Dim tx = "Look at the first card: the multiplication has become an addition of two products, all on one line. Do the same in the other cards: write the addition and its result."
-                    p_cons8(tx, 120, 14, 12, 1, True, spieg_scrivi_tab_mezzo_t_6, 1)
+                    p_cons8(tx, 120, 14, 12, 1, True, spieg_scrivi_tab_t_3, 1)
 
                     ' Tens, units and second factor of the four multiplications to complete.
                     Dim dec = New Integer() {30, 10, 40, 20}

@@ -12,7 +12,7 @@ Module ExerciseRunner
                 If memorizza(, , , , , , , , , , , True) = "inizio" Then
                     scarica_es()
                     Dim tx
-                    If ne = 1 Then tx = "These pictures are arranged in an ARRAY: rows of the same length, one under the other. To know how many they are, count the rows and the pictures in one row, then multiply: 3 rows of 4 pictures are 3x4=12. Complete the cards."
+                    If ne = 1 Then tx = "These pictures are arranged in an ARRAY: rows of the same length, one under the other. To know how many they are, count the rows and the pictures in one row, then multiply: 2 rows of 3 pictures are 2x3=6. Complete the cards."
                     If ne > 1 Then tx = "Same work: count the rows and the pictures in each row, then write the multiplication."
                     p_cons8(tx, 120, 12, 12, 9, True, spieg_scrivi_tab_t_3, 3)
 
