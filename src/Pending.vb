@@ -2,13 +2,6 @@
 ' "Until every module compiles"): entrata still calls their prep_int and ritorno_int, which do
 ' nothing here. Each issue that brings a module into the build deletes its placeholder.
 
-Module ExerciseRunner2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner3
     Sub prep_int()
     End Sub
@@ -23,20 +16,6 @@ Module ExerciseController
     End Sub
 End Module
 
-Module ExerciseRunner4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module UnitExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule3
     Sub prep_int()
     End Sub
@@ -45,20 +24,6 @@ Module ExerciseModule3
 End Module
 
 Module ExerciseRunner5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseFlow
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -135,13 +100,6 @@ Module ExerciseRunner11
     End Sub
 End Module
 
-Module ExerciseModule8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner12
     Sub prep_int()
     End Sub
@@ -150,13 +108,6 @@ Module ExerciseRunner12
 End Module
 
 Module ExerciseController4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner13
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -177,13 +128,6 @@ Module ExerciseForm
     End Sub
 End Module
 
-Module ExerciseController6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner15
     Sub prep_int()
     End Sub
@@ -192,13 +136,6 @@ Module ExerciseRunner15
 End Module
 
 Module ExerciseController7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseScreens
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -226,9 +163,3 @@ Module ExerciseRunner17
     End Sub
 End Module
 
-Module ExerciseRunner18
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
