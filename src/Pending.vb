@@ -2,34 +2,6 @@
 ' "Until every module compiles"): entrata still calls their prep_int and ritorno_int, which do
 ' nothing here. Each issue that brings a module into the build deletes its placeholder.
 
-Module ExerciseRunner3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner7
     Sub prep_int()
     End Sub
@@ -65,13 +37,6 @@ Module ExerciseRunner9
     End Sub
 End Module
 
-Module ExerciseScreen
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseModule7
     Sub prep_int()
     End Sub
@@ -100,20 +65,6 @@ Module ExerciseRunner11
     End Sub
 End Module
 
-Module ExerciseRunner12
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner14
     Sub prep_int()
     End Sub
@@ -135,28 +86,7 @@ Module ExerciseRunner15
     End Sub
 End Module
 
-Module ExerciseController7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner16
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController10
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner17
     Sub prep_int()
     End Sub
     Sub ritorno_int()
