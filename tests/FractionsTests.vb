@@ -1,71 +1,167 @@
-' Fractions and decimals (issue 11): the strips and boards of prep_fraz, coloured by the lessons
-' through the "f" actions that MainForm stores.
+' Fractions and decimals (issue 11): lessons 31 to 34 from Start to End, as a pupil plays them:
+' strips and boards of prep_fraz coloured through the "f" actions that MainForm stores (and the
+' "l2" presses of lesson 32), fractions read and written in tags, each with a wrong answer refused.
 Public Class FractionsTests
-    ' A screen as ExerciseRunner11 exercise 1 builds it: 2 x 2 boards of tenths, disabled and tagged
-    ' "marcato" by the lesson. Screen -4 opens nothing, so every action stays as MainForm stored it.
-    Private Shared Function tavolette() As MainForm
-        Dim f = apri(-4)
-        eserc(1) = 4 : eserc(2) = 4 : ult_eserc = 2 : esercx = 1 : ne = 1 : sotto_es = 2
-        ExercisePresenter.prep_intervento()
-        prep_fraz.p_tavolette_dec(20, 130, 2, 2, 150, 15, 180, 180, 0, Color.Red)
-        For a = 1 To 40
-            l2_t(a).Enabled = False
-            l2_t(a).Tag = "marcato"
-        Next
-        Return f
-    End Function
-
     ' The pointer at the middle of a control, in the form's coordinates.
     Private Shared Function mezzo(c As Control, tasto As MouseButtons, Optional clic As Integer = 0) As MouseEventArgs
         Return New MouseEventArgs(tasto, clic, c.Left + c.Width \ 2, c.Top + c.Height \ 2, 0)
     End Function
 
+    ' Enter pressed as the keyboard does, through the form's KeyDown handler.
+    Private Shared Sub invio(f As MainForm)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    ' The name of a part: 2 "half", 3 "third" ... 10 "tenth"; of more than one part, "halves", "thirds"...
+    Private Shared Function parte(quante As Integer, di As Integer) As String
+        Dim nome = {"", "", "half", "third", "quarter", "fifth", "sixth", "seventh", "eighth", "ninth", "tenth"}(di)
+        If quante = 1 Then Return nome
+        Return If(di = 2, "halves", nome & "s")
+    End Function
+
+    ' Strip k (from 1) of p_strisce_fraz: its coloured parts and all its parts, as the pupil sees them.
+    Private Shared Function striscia(k As Integer, colore As Color) As Integer()
+        Dim celle = Enumerable.Range((k - 1) * 10 + 1, 10).Select(Function(a) l2_t(a)).Where(Function(c) c.Visible)
+        Return {celle.Count(Function(c) c.BackColor = colore), celle.Count()}
+    End Function
+
+    ' Writes an answer in a tag in place of its dots (or after its text) and presses Enter.
+    Private Shared Sub rispondi(f As MainForm, t As TextBox, risposta As String)
+        t.Focus()
+        t.Text = t.Text.TrimEnd("."c) & risposta
+        invio(f)
+    End Sub
+
     <Fact>
-    Sub Dragging_over_disabled_cells_stores_each_cell_under_the_pointer()
-        Dim f = tavolette()
-        ' Over a disabled cell the form gets the moves (with the button held it keeps the mouse):
-        ' each stores the cell under the pointer, its index in Controls, as the lessons read it.
-        For Each a In {1, 2, 3, 13, 34}
-            f.f_MouseMove(f, mezzo(l2_t(a), MouseButtons.Left))
-            Assert.Equal("f", memorizza(, , , , , , , , , , , True))
-            Assert.Equal("mousemove", memorizza(, , , , , , , , , , , , , True))
-            Assert.Same(l2_t(a), f.Controls.Item(memorizza(, , , , , , , , True)))
-            Assert.Equal(MouseButtons.Left, memorizza(, , , , , , , True))
+    Sub Lesson31_names_the_coloured_parts_of_strips_from_Start_to_End()
+        Dim f = apri(31)
+        For es = 1 To 6
+            f.inizio.PerformClick()
+            For k = 1 To 6
+                Dim s = striscia(k, Color.Magenta)
+                Dim nome = parte(s(0), s(1))
+                Select Case es
+                    Case 1, 3
+                        If k > 3 Then rispondi(f, t6_t(k), nome)
+                    Case 2, 4
+                        Dim giusto = If(es = 2, "one ", s(0) & " ") & nome
+                        If es = 2 AndAlso k = 1 Then
+                            clic_ct(f, 2)
+                            Assert.Equal("99", f.punti.Text)
+                        End If
+                        clic_ct(f, Enumerable.Range(3 * k - 2, 3).First(Function(b) ct(b).Text = giusto))
+                    Case Else
+                        If k > 1 Then rispondi(f, t5_t(k), s(0) & " " & nome)
+                End Select
+            Next
+            Assert.Equal("Exact", f.esatt.Text)
         Next
-        f.f_MouseMove(f, mezzo(l2_t(35), MouseButtons.Right))
-        Assert.Same(l2_t(35), f.Controls.Item(memorizza(, , , , , , , , True)))
-        Assert.Equal(MouseButtons.Right, memorizza(, , , , , , , True))
-        ' Off the boards (between two of them) nothing is stored.
-        f.f_MouseMove(f, New MouseEventArgs(MouseButtons.Left, 0, CInt(175 * rs), CInt(150 * rsh), 0))
-        Assert.Equal("f", memorizza())
-        Assert.Same(l2_t(35), f.Controls.Item(memorizza(, , , , , , , , True)))
-        f.f_DoubleClick(f, mezzo(l2_t(27), MouseButtons.Left, 2))
-        Assert.Equal("dblclick", memorizza(, , , , , , , , , , , , , True))
-        Assert.Same(l2_t(27), f.Controls.Item(memorizza(, , , , , , , , True)))
-        ' Untagged cells (strips clicked in Intervention32) store "l2" with their index in l2_t.
-        prep_fraz.p_strisce_fraz(1, 400, 2, 30, 400, 40, {4, 3}, {1, 1}, Color.White, Color.White)
-        f.l2_MouseDown(l2_t(53), New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))
-        Assert.Equal({"l2", 53, "mousedown", MouseButtons.Right},
-                     {memorizza(, , , , , , , , , , , True), memorizza(, , , , , , , , True), memorizza(, , , , , , , , , , , , , True), memorizza(, , , , , , , True)})
-        Assert.False(l2_t(54).Visible)
+        Assert.Equal("End", f.inizio.Text)
+        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(30))
+    End Sub
+
+    ' A press on a label of l2_t, as the pupil's mouse makes it.
+    Private Shared Sub premi_l2(f As MainForm, i As Integer, Optional tasto As MouseButtons = MouseButtons.Left)
+        f.l2_MouseDown(l2_t(i), New MouseEventArgs(tasto, 1, 3, 3, 0))
+    End Sub
+
+    ' How a fraction is read: "2 fifths", "1 half".
+    Private Shared Function lettura(num As String, den As String) As String
+        Return num & " " & parte(num, den)
+    End Function
+
+    <Fact>
+    Sub Lesson32_reads_writes_and_colours_fractions_from_Start_to_End()
+        Dim f = apri(32)
+        f.inizio.PerformClick()
+        ' Exercise 1: each green card (l2_t 7-12) goes beside the yellow card (l2_t 1-6) whose
+        ' fraction (numerators l1_t 1-6, denominators l1_t 7-12) it reads.
+        For g = 7 To 12
+            Dim v = Enumerable.Range(1, 6).First(Function(k) lettura(l1_t(k).Text, l1_t(k + 6).Text) = l2_t(g).Text)
+            premi_l2(f, g)
+            premi_l2(f, v)
+        Next
+        f.inizio.PerformClick()
+        ' Exercise 2: tag k (tt 2-12) reads the fraction l1_t(k) over l1_t(k + 12).
+        For k = 2 To 12
+            rispondi(f, tt(k), UCase(lettura(l1_t(k).Text, l1_t(k + 12).Text)))
+        Next
+        f.inizio.PerformClick()
+        ' Exercise 3: strip k's coloured parts in t7_t(k), all its parts in t7_t(k + 8).
+        For k = 2 To 8
+            Dim s = striscia(k, Color.Magenta)
+            rispondi(f, t7_t(k), s(0))
+            rispondi(f, t7_t(k + 8), s(1))
+        Next
+        ' Exercises 4 and 5: the fraction of the card (t7_t 1 over 2) coloured on the strip of as
+        ' many parts as its denominator.
+        For n = 1 To 12
+            f.inizio.PerformClick()
+            Dim k = Enumerable.Range(1, 6).First(Function(j) striscia(j, Color.White)(1) = Val(t7_t(2).Text))
+            If n = 1 Then
+                ' As many parts coloured on the strip beside it are refused, at a point's cost.
+                Dim altra = If(k = 1, 2, k - 1)
+                For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (altra - 1) * 10 + a) : Next
+                invio(f)
+                Assert.Equal("99", f.punti.Text)
+                For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (altra - 1) * 10 + a, MouseButtons.Right) : Next
+            End If
+            For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (k - 1) * 10 + a) : Next
+            invio(f)
+            Assert.Equal("Exact", f.esatt.Text)
+        Next
+        Assert.Equal("End", f.inizio.Text)
+        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(31))
+    End Sub
+
+    ' Moves the pointer, the left button held, over cells primo to primo + quante - 1.
+    Private Shared Sub colora(f As MainForm, celle As Label(), primo As Integer, quante As Integer)
+        For a = primo To primo + quante - 1 : f.f_MouseMove(f, mezzo(celle(a), MouseButtons.Left)) : Next
     End Sub
 
     <Fact>
-    Sub A_new_exercise_starts_on_a_cleared_screen_while_the_next_item_keeps_it()
-        Dim f = tavolette()
-        fine()
-        Assert.Equal(2, ne)
-        Assert.True(l2_t(40).Visible)
-        For a = 1 To 3 : fine() : Next
-        Assert.Equal(2, esercx)
-        Assert.False(l2_t(1).Visible)
-        ' The next boards take l2_t from 1 again, as FractionExercises reads them.
-        prep_fraz.p_tavolette_dec(20, 130, 3, 2, 150, 15, 180, 250, 0, Color.Red)
-        Assert.True(l2_t(60).Visible)
-        Assert.False(l2_t(61).Visible)
+    Sub Lesson33_colours_decimal_fractions_and_compares_them_from_Start_to_End()
+        Dim f = apri(33)
+        ' Exercises 1-3, 6, 7: n boards (strips) of a cells each, board k under the fraction
+        ' l1_t(k) over l1_t(n + k); exercises 4 and 5: a board of tenths and one of hundredths.
+        Dim tavole = {(l2_t, 8, 10), (l2_t, 6, 10), (l3_t, 6, 100), (Nothing, 2, 0), (Nothing, 2, 0), (l3_t, 3, 100), (l2_t, 3, 10)}
+        Dim risposte = {"", "", "", "10 100 greater left", "equal equal greater equal", "10 30 70", "1 4 6"}
+        For es = 0 To 6
+            f.inizio.PerformClick()
+            Dim t = tavole(es)
+            For k = 1 To t.Item2
+                Dim celle = If(t.Item1, If(k = 1, l2_t, l3_t))
+                Dim a = If(t.Item1 Is Nothing, Choose(k, 10, 100), t.Item3)
+                colora(f, celle, If(t.Item1 Is Nothing, 1, (k - 1) * a + 1), l1_t(k).Text * a / l1_t(t.Item2 + k).Text)
+            Next
+            If es = 0 Then
+                ' One square short on the third strip is refused and costs a point.
+                f.f_MouseMove(f, mezzo(l2_t(27), MouseButtons.Right))
+                invio(f)
+                Assert.Equal("99", f.punti.Text)
+                colora(f, l2_t, 27, 1)
+            End If
+            invio(f)
+            Assert.Equal("Exact", f.esatt.Text)
+            If risposte(es) = "" Then Continue For
+            f.inizio.PerformClick()
+            ' The questions lie under the boards coloured in the item before.
+            Assert.Equal(Color.Magenta, l3_t(1).BackColor)
+            For Each r In Split(risposte(es))
+                rispondi(f, CType(f.ActiveControl, TextBox), r)
+            Next
+        Next
+        ' Exercise 8: tenths l1_t(k) / l1_t(24 + k) against hundredths l1_t(12 + k) / l1_t(36 + k).
+        f.inizio.PerformClick()
+        For k = 4 To 12
+            Dim d = Math.Sign(Val(l1_t(k).Text) * 10 - Val(l1_t(12 + k).Text))
+            rispondi(f, t7_t(k), Choose(d + 2, "<", "=", ">"))
+        Next
+        Assert.Equal("End", f.inizio.Text)
+        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(32))
     End Sub
 
-    <Fact(Skip:="Lesson 34 comes into the build once p_l1_11 (operaz) is merged")>
+    <Fact>
     Sub Lesson34_colours_tenths_and_hundredths_from_Start_to_End()
         Dim f = apri(34)
         f.inizio.PerformClick()
@@ -73,7 +169,7 @@ Public Class FractionsTests
         For es = 0 To 5
             Dim celle As Label() = If(es = 0 OrElse es = 2, l2_t, l3_t)
             For n = 0 To 3
-                For a = 1 To quanti(es, n) : f.f_MouseMove(f, mezzo(celle(a), MouseButtons.Left)) : Next
+                colora(f, celle, 1, quanti(es, n))
                 If es = 0 AndAlso n = 0 Then
                     ' One strip too many is refused and costs a point; the right button takes it away.
                     f.f_MouseMove(f, mezzo(celle(35), MouseButtons.Left))
