@@ -557,7 +557,7 @@ Module Intervention32
                         If ne > 1 Then t1 = "Color the part of the strip indicated by the fraction."
                         '*********** Parte di spiegazione ************* 
                         Dim x1_1 As String = t1
-                        Dim w1 As String = "To color the parts of a strip, click with the left mouse button; to remove the color, click again with the left mouse button. When you have finished coloring, press 'Enter'."
+                        Dim w1 As String = "To color the parts of a strip, click with the left mouse button; to remove the color, click it with the right mouse button. When you have finished coloring, press 'Enter'."
                         Call p_cons8(x1_1, 95, 14, 12, 9, True, w1, 1)
 
                         Dim n_es As Object = 1
@@ -779,7 +779,7 @@ Module Intervention32
                         If ne > 1 Then t1 = "Color the part of the strip indicated by the fraction."
                         '*********** Parte di spiegazione ************* 
                         Dim x1_1 As String = t1
-                        Dim w1 As String = "To color the parts of a strip, click with the left mouse button; to remove the color, click again with the left mouse button. When you have finished coloring, press 'Enter'."
+                        Dim w1 As String = "To color the parts of a strip, click with the left mouse button; to remove the color, click it with the right mouse button. When you have finished coloring, press 'Enter'."
                         Call p_cons8(x1_1, 95, 14, 12, 9, True, w1, 1)
 
                         Dim n_es As Object = 1

@@ -52,6 +52,7 @@ Module prep_testo
                        "card and a line joins them; if it is wrong, you lose a point and can try again. When every item " &
                        "is joined, 'Exact' appears."
         spieg_ass = "To match the cards, press the left mouse button on a green card, keep it down while you move " &
-                    "the card next to the yellow card it goes with, then let the button go. Do the same with every green card."
+                    "the card next to the yellow card it goes with, then let the button go: a line joins them. If the card " &
+                    "does not go with that one, it goes back to its place and you lose a point. Do the same with every green card."
     End Sub
 End Module

@@ -161,6 +161,14 @@ Public Class FractionsTests
         Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(32))
     End Sub
 
+    ' A press and release of the left button over control c, as X hands them to the form itself.
+    Private Shared Sub premi_form(f As MainForm, c As Control)
+        Dim wndproc = GetType(Form).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim punto As New IntPtr((c.Top + 3) * 65536 + c.Left + 3)
+        wndproc.Invoke(f, {Message.Create(f.Handle, &H201, New IntPtr(1), punto)})
+        wndproc.Invoke(f, {Message.Create(f.Handle, &H202, IntPtr.Zero, punto)})
+    End Sub
+
     <Fact>
     Sub Lesson34_colours_tenths_and_hundredths_from_Start_to_End()
         Dim f = apri(34)
@@ -172,8 +180,10 @@ Public Class FractionsTests
                 colora(f, celle, 1, quanti(es, n))
                 If es = 0 AndAlso n = 0 Then
                     ' One strip too many is refused and costs a point; the right button takes it away.
+                    ' The press over the disabled strips reaches the form and leaves Enter to ok.
+                    premi_form(f, celle(35))
                     f.f_MouseMove(f, mezzo(celle(35), MouseButtons.Left))
-                    f.ok.PerformClick()
+                    invio(f)
                     Assert.Equal("99", f.punti.Text)
                     Assert.Equal(2, sotto_es)
                     f.f_MouseMove(f, mezzo(celle(35), MouseButtons.Right))
@@ -185,7 +195,7 @@ Public Class FractionsTests
                     f.f_DoubleClick(f, mezzo(l3_t(350), MouseButtons.Left, 2))
                     Assert.Equal(Color.White, l3_t(400).BackColor)
                 End If
-                f.ok.PerformClick()
+                invio(f)
                 Assert.Equal("Exact", f.esatt.Text)
                 If es < 5 OrElse n < 3 Then f.inizio.PerformClick()
             Next
