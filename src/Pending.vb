@@ -9,13 +9,6 @@ Module ExerciseRunner
     End Sub
 End Module
 
-Module ExerciseRunner2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner3
     Sub prep_int()
     End Sub
@@ -30,42 +23,7 @@ Module ExerciseController
     End Sub
 End Module
 
-Module ExerciseRunner4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module UnitExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ArithmeticExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MultiplicationExercises4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ArrayExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -86,20 +44,6 @@ Module ExerciseRunner5
     End Sub
 End Module
 
-Module ExerciseRunner6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseFlow
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner7
     Sub prep_int()
     End Sub
@@ -108,13 +52,6 @@ Module ExerciseRunner7
 End Module
 
 Module ExerciseRunner8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule4
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -149,20 +86,6 @@ Module ExerciseScreen
     End Sub
 End Module
 
-Module ExerciseModule6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner12
     Sub prep_int()
     End Sub
@@ -171,20 +94,6 @@ Module ExerciseRunner12
 End Module
 
 Module ExerciseController4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner13
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController5
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -205,27 +114,6 @@ Module ExerciseForm
     End Sub
 End Module
 
-Module ExerciseModule9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController6
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner15
     Sub prep_int()
     End Sub
@@ -234,27 +122,6 @@ Module ExerciseRunner15
 End Module
 
 Module ExerciseController7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseScreens
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController9
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module AbacusLessonModule
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -282,16 +149,3 @@ Module ExerciseRunner17
     End Sub
 End Module
 
-Module ExerciseRunner18
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module MathExercises2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
