@@ -9,35 +9,7 @@ Module ExerciseRunner
     End Sub
 End Module
 
-Module ExerciseRunner3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule3
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner5
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -79,27 +51,6 @@ Module ExerciseRunner9
     End Sub
 End Module
 
-Module ExerciseScreen
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner12
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner14
     Sub prep_int()
     End Sub
@@ -121,28 +72,7 @@ Module ExerciseRunner15
     End Sub
 End Module
 
-Module ExerciseController7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner16
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController10
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner17
     Sub prep_int()
     End Sub
     Sub ritorno_int()
