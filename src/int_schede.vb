@@ -41,33 +41,10 @@ Module int_schede
         MainForm.Show()
         MainForm.WindowState = FormWindowState.Maximized
 
+        prep_rtbox.p_rtb(490, 760, 20, 50, Color.LightYellow, "s_schede", "f.i.n.e.schede")
+
         Dim lf = {New Font("arial", 18 * rsh, FontStyle.Bold)}
         prep_la.p_l_trasp({40}, {700}, {"Worksheets"}, {20}, {5}, lf, {2}, {0}, {Color.Transparent}, {Color.Navy})
-
-        MainForm.rtb.Width = 760 * rs
-        MainForm.rtb.Height = 490 * rsh
-        MainForm.rtb.Top = 50 * rsh
-        MainForm.rtb.Left = 20 * rs
-        MainForm.rtb.BackColor = Color.LightYellow
-        ' Shown before it takes the text: Mono's RichTextBox fails laying out a long text when its
-        ' window is made afterwards.
-        MainForm.rtb.Visible = True
-        MainForm.rtb.Enabled = True
-
-        Dim n1m, n2m As Object
-
-        MainForm.rtbm.LoadFile("spieg.rtf")
-
-        Dim a As Object = "s_schede"
-        Dim b As Object = "f.i.n.e.schede"
-        n1m = MainForm.rtbm.Find(a) + Len(a)
-        n2m = MainForm.rtbm.Find(b)
-
-        MainForm.rtbm.SelectionStart = n1m
-        MainForm.rtbm.SelectionLength = n2m - n1m
-
-        MainForm.rtb.Rtf = MainForm.rtbm.SelectedRtf
-        MainForm.rtb.SelectionLength = 0
 
         lf = {New Font("arial", 12 * rsh, FontStyle.Bold)}
         prep_cb.p_c({35}, {100}, {"Close"}, {680}, {545}, {Color.LightGray}, lf)
