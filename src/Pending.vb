@@ -2,20 +2,6 @@
 ' "Until every module compiles"): entrata still calls their prep_int and ritorno_int, which do
 ' nothing here. Each issue that brings a module into the build deletes its placeholder.
 
-Module ExerciseRunner
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseController2
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner7
     Sub prep_int()
     End Sub
@@ -38,34 +24,6 @@ Module ExerciseModule5
 End Module
 
 Module FlowchartExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module Intervention32
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module FractionExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner11
     Sub prep_int()
     End Sub
     Sub ritorno_int()
