@@ -1151,7 +1151,7 @@ Module ExerciseRunner14
                                 colore = {Color.Red, Color.DeepSkyBlue, Color.DeepSkyBlue, Color.DeepSkyBlue},
                                 trasp = {Color.Transparent}
                             prep_la.p_l1_11(cr, lx, ln, posx, posy, font, sing_m, num_l, colore, trasp)
-                            Dim text()
+                            Dim text() As String
                             ' Each question gets the same three options in the same order, so the
                             ' nine entries repeat in groups of three.
                             text = {"The number of eggs to distribute.", "The number of children who are satisfied.", "The number of eggs received by one child.",
@@ -1171,7 +1171,7 @@ Module ExerciseRunner14
                             att_risp.att_risposte_c({1, 6, 8}, True)
                         End If
                     Case > 1
-                        att_risp.att_risposte_c({1, 5, 9}, True)
+                        att_risp.att_risposte_c({1, 6, 8}, True)
                 End Select
         End Select
     End Sub
@@ -1308,7 +1308,7 @@ Module ExerciseRunner14
                                 colore = {Color.Red, Color.DeepSkyBlue, Color.DeepSkyBlue, Color.DeepSkyBlue},
                                 trasp = {Color.Transparent}
                             prep_la.p_l1_11(cr, lx, ln, posx, posy, font, sing_m, num_l, colore, trasp)
-                            Dim text()
+                            Dim text() As String
                             text = {"The number of little hearts to distribute.", "The number of children who are satisfied.", "The number of little hearts received by one child.",
                                 "The number of little hearts to distribute.", "The number of children who are satisfied.", "The number of little hearts received by one child.",
                                 "The number of little hearts to distribute.", "The number of children who are satisfied.", "The number of little hearts received by one child."}
@@ -1325,7 +1325,7 @@ Module ExerciseRunner14
                             att_risp.att_risposte_c({1, 6, 8}, True)
                         End If
                     Case > 1
-                        att_risp.att_risposte_c({1, 5, 9}, True)
+                        att_risp.att_risposte_c({1, 6, 8}, True)
                 End Select
         End Select
     End Sub

@@ -100,13 +100,6 @@ Module ExerciseFlow
     End Sub
 End Module
 
-Module ExerciseRunner7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner8
     Sub prep_int()
     End Sub
@@ -115,20 +108,6 @@ Module ExerciseRunner8
 End Module
 
 Module ExerciseModule4
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module FlowchartExercises
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -219,13 +198,6 @@ Module ExerciseController5
     End Sub
 End Module
 
-Module ExerciseRunner14
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseForm
     Sub prep_int()
     End Sub
@@ -283,13 +255,6 @@ Module ExerciseController9
 End Module
 
 Module AbacusLessonModule
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner16
     Sub prep_int()
     End Sub
     Sub ritorno_int()

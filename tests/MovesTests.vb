@@ -1,77 +1,10 @@
-' Moving pictures and labels (issue 9): att_spost_im, att_spost_l1 and att_risposte_l1 on the real
-' MainForm, driven through its pointer handlers. The lessons that call them are not in the build
-' yet, so each test opens the lesson's screen, draws its standard screen as its prep_int does, and
-' runs the lesson's own step (built with its arguments, checked as its sotto_es 4 checks) after
-' every action, as entrata.ritorno would.
+' Moving pictures and labels (issue 9): the lessons that have the pupil drag eggs into boxes,
+' draw them in boxes with clicks, or move sentences into a flowchart, each opened as the lesson menu
+' opens it and played from Start to End through the form's own handlers.
 Public Class MovesTests
-    ' Lesson 41 (ExerciseRunner14), exercise 1, item 1: 16 boxes in rows from the bottom, 12 eggs to
-    ' put in the first 12 boxes; p_im_ter takes the arguments the lesson gives p_im3_6.
-    Private Sub uova_41()
-        Dim uova = {17, 18, 19, 20, 21, 22, 23, 24, 25, 26, 27, 28}
-        If sotto_es = 1 AndAlso memorizza() = "inizio" Then
-            p_im_ter(calc3_posx(80, 50, 8, 2), calc3_posy(540, 51, 8, 2), {252}, {0.8}, {0}, {True})
-            p_im_ter(calc_posx(250, 44, 2, 6), calc_posy(500, 50, 2, 6), {251}, {0.34}, {0}, {True})
-            att_spost_im(uova)
-        ElseIf sotto_es = 2 OrElse sotto_es = 3 Then
-            att_spost_im(uova)
-            ' "ok" hands the action to sotto_es 4 through entrata.ritorno: here, to the lines below.
-        End If
-        If sotto_es = 4 AndAlso memorizza() = "ok" Then
-            Dim pieni = 0
-            For a = 1 To 12
-                Dim c = pt(a).Left + pt(a).Width / 2, d = pt(a).Top + pt(a).Height / 2
-                If Not uova.Any(Function(u) Math.Abs(pt(u).Left + pt(u).Width / 2 - c) < 8 * rs AndAlso
-                                            Math.Abs(pt(u).Top + pt(u).Height / 2 - d) < 8 * rs) Then Exit For
-                pieni += 1
-            Next
-            If pieni <> 12 Then errore() : sotto_es = 2
-            If pieni = 12 Then p_inizio(5, True)
-        ElseIf sotto_es = 5 AndAlso memorizza() = "inizio" Then
-            fine()
-        End If
-    End Sub
-
-    ' Lesson 25 (FlowchartExercises), exercise 2: five empty blocks (l1_t 1 to 5, laid out as p_l1_11
-    ' lays them) and the five sentences to move into them (l1_t 6 to 10), checked in order.
-    Private Sub blocchi_25()
-        Dim frasi = {6, 7, 8, 9, 10}
-        If sotto_es = 1 AndAlso memorizza() = "inizio" Then
-            Dim testi = {"", "", "", "", "", "He brushes his teeth", "Luca gets out of bed", "Start", "End", "He gets dressed"}
-            For a = 1 To 10
-                colloca(l1_t(a), (a - 1) Mod 5, 30, 200, If(a <= 5, 26, 300), calc_posy(130, 95, 5, 1))
-                l1_t(a).Text = testi(a - 1)
-            Next
-            att_spost_l1(frasi)
-        ElseIf sotto_es = 2 OrElse sotto_es = 3 Then
-            att_spost_l1(frasi)
-        End If
-        If sotto_es = 4 AndAlso memorizza() = "ok" Then
-            Dim ordine = {3, 2, 1, 5, 4}, passo = 0
-            For a = 1 To 5
-                If Math.Abs(l1_t(a).Top - l1_t(ordine(a - 1) + 5).Top) < 15 And Math.Abs(l1_t(a).Left - l1_t(ordine(a - 1) + 5).Left) < 50 Then passo += 1
-            Next
-            If passo <> 5 Then errore() : sotto_es = 2
-            If passo = 5 Then p_inizio(5, True)
-        End If
-    End Sub
-
-    ' The lesson's prep_int: its exercises, then the standard screen; and a click of Start.
-    Private Function prepara(n As Integer, esercizi As Integer(), passo As Action) As MainForm
-        Dim f = apri(n)
-        f.Location = Point.Empty
-        Array.Clear(eserc, 0, eserc.Length)
-        esercizi.CopyTo(eserc, 1)
-        ult_eserc = esercizi.Length
-        esercx = 1 : ne = 1 : sotto_es = 1 : sotto_sotto_es = 1
-        ExercisePresenter.prep_intervento()
-        f.inizio.PerformClick()
-        passo()
-        Return f
-    End Function
-
     ' The pupil presses the left button on control c, moves the pointer so that c's centre comes to
-    ' (x, y) on the form, and releases it; the lesson's step runs after each action.
-    Private Sub trascina(f As MainForm, c As Control, x As Integer, y As Integer, Optional passo As Action = Nothing)
+    ' (x, y) on the form, and releases it.
+    Private Sub trascina(f As MainForm, c As Control, x As Integer, y As Integer)
         Dim giu, muovi, su As Action(Of Object, MouseEventArgs)
         If TypeOf c Is PictureBox Then
             giu = AddressOf f.pt_MouseDown : muovi = AddressOf f.pt_MouseMove : su = AddressOf f.pt_MouseUp
@@ -83,7 +16,6 @@ Public Class MovesTests
         For Each p In passi
             Cursor.Position = f.PointToScreen(p.Item1)
             p.Item2(c, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-            passo?.Invoke()
         Next
     End Sub
 
@@ -125,67 +57,106 @@ Public Class MovesTests
         Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(14))
     End Sub
 
-    <Fact>
-    Sub Eggs_dropped_in_the_boxes_are_accepted_and_a_wrong_drop_costs_a_point()
-        Dim f = prepara(41, {2, 2, 1, 1, 2, 2, 2, 2, 2, 2}, AddressOf uova_41)
-        Assert.True(f.ok.Focused)
-        Assert.Equal(2, sotto_es)
-        ' The first egg dropped in box 2, box 1 left empty: refused.
-        trascina(f, pt(17), pt(2).Left + pt(2).Width \ 2, pt(2).Top + pt(2).Height \ 2, AddressOf uova_41)
-        Assert.Equal(pt(2).Left + pt(2).Width \ 2, pt(17).Left + pt(17).Width \ 2)
-        f.ok.PerformClick() : uova_41()
-        Assert.Equal("99", f.punti.Text)
-        Assert.Equal("Wrong", f.esatt.Text)
-        Assert.Equal(2, sotto_es)
-        ' Dragging goes on: each egg into its box, 2 a row from the bottom.
-        For a = 1 To 12
-            trascina(f, pt(a + 16), pt(a).Left + pt(a).Width \ 2 + 3, pt(a).Top + pt(a).Height \ 2 - 3, AddressOf uova_41)
+    ' The numbers of a step: "3" or a range "1-6".
+    Private Function numeri(parti As IEnumerable(Of String)) As Integer()
+        Return parti.SelectMany(Function(p) If(p.Contains("-"), Enumerable.Range(CInt(p.Split("-"c)(0)), CInt(p.Split("-"c)(1)) - CInt(p.Split("-"c)(0)) + 1), {CInt(p)})).ToArray()
+    End Function
+
+    ' Plays a lesson's items in order, one step each: Start (or Continue, Proceed) and then what the
+    ' pupil does: "-" nothing (a screen to look at), "m" the eggs pt(17), pt(18)... dragged into the
+    ' boxes listed and Enter, "d" a left click on each box listed (an egg drawn in it) and Enter,
+    ' "e" a right click on each (the egg rubbed out) and Enter, "s" the answers typed in the tags
+    ' tt(1), tt(2)..., "c" the buttons listed clicked, "g" keys typed on the grid, "f" the labels of
+    ' l1_t listed clicked, "t" the labels listed moved into the blocks l1_t(1), l1_t(2)... and Enter.
+    ' A step ending in "!" is a mistake: it must cost a point, and the item goes on with the next step.
+    Private Sub gioca(f As MainForm, ParamArray passi() As String)
+        Dim sbaglio = False
+        f.Location = Point.Empty
+        For Each passo In passi
+            If Not sbaglio Then f.inizio.PerformClick()
+            sbaglio = passo.EndsWith("!")
+            Dim parti = passo.TrimEnd("!"c, " "c).Split(" "c), punti = CInt(f.punti.Text), n = If("mtdecf".Contains(parti(0)), numeri(parti.Skip(1)), {})
+            Select Case parti(0)
+                Case "m", "t"
+                    Dim arr As Control() = If(parti(0) = "m", pt, l1_t)
+                    For k = 0 To UBound(n)
+                        Dim c = arr(If(parti(0) = "m", 17 + k, n(k))), s = arr(If(parti(0) = "m", n(k), k + 1))
+                        trascina(f, c, s.Left + s.Width \ 2, s.Top + s.Height \ 2)
+                    Next
+                    f.ok.PerformClick()
+                Case "d", "e"
+                    For Each k In n
+                        f.pt_MouseDown(pt(k), New MouseEventArgs(If(parti(0) = "d", MouseButtons.Left, MouseButtons.Right), 1, 0, 0, 0))
+                    Next
+                    f.ok.PerformClick()
+                Case "s"
+                    For k = 1 To UBound(parti)
+                        scrivi(f, tt(k), tt(k).Text & parti(k))
+                    Next
+                Case "c"
+                    For Each k In n
+                        clic_ct(f, k)
+                    Next
+                Case "g"
+                    For Each c In parti(1)
+                        tasto.Invoke(f, {New KeyPressEventArgs(c)})
+                    Next
+                Case "f"
+                    For Each k In n
+                        f.l1_MouseDown(l1_t(k), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                    Next
+            End Select
+            If sbaglio Then
+                Assert.Equal((punti - 1).ToString(), f.punti.Text)
+                Assert.Equal("Wrong", f.esatt.Text)
+            Else
+                Assert.Contains(f.inizio.Text, {"Continue", "Proceed", "End"})
+            End If
         Next
-        Assert.True(pt(1).Top > pt(3).Top)
-        f.ok.PerformClick() : uova_41()
-        Assert.Equal("99", f.punti.Text)
-        Assert.Equal("Continue", f.inizio.Text)
-        Assert.Equal(5, sotto_es)
+        Assert.Equal("End", f.inizio.Text)
+    End Sub
+
+    Private Shared ReadOnly tasto As Reflection.MethodInfo =
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    ' Lessons 25 (FlowchartExercises) and 55 (ExerciseRunner16): a flowchart to read, its blocks
+    ' picked with clicks, then its sentences moved back into the empty blocks; the same for a second
+    ' flowchart. A wrong block picked, and a sentence moved into the wrong block, cost a point each.
+    <Theory>
+    <InlineData(25, "3", "4", "1 5", "2-4", "8 7 6 10 9", "3", "5", "1 6", "2-5", "10 9 7 12 11 8")>
+    <InlineData(55, "6", "4", "2-4 6", "5", "11 9 8 13 12 14 10", "6", "5", "2 3 5 6", "4", "11 9 8 13 12 14 10")>
+    Sub A_flowchart_lesson_runs_from_Start_to_End(lezione As Integer, ParamArray p() As String)
+        Dim f = apri(lezione)
+        gioca(f, "-", "f 2 !", "f " & p(0), "f " & p(1), "f " & p(2), "f " & p(3),
+              "t " & String.Join(" ", p(4).Split(" "c).Reverse()) & " !", "t " & p(4),
+              "-", "f " & p(5), "f " & p(6), "f " & p(7), "f " & p(8), "t " & p(9))
+        Assert.Equal("98", IO.File.ReadAllLines("voti.txt")(lezione - 1))
     End Sub
 
     <Fact>
-    Sub Sentences_moved_into_the_flowchart_are_checked_in_order()
-        Dim f = prepara(25, {5, 1, 5, 1}, AddressOf blocchi_25)
-        f.esatt.Text = ""
-        ' "Start" into block 1, "Luca gets out of bed" into 3 and "He brushes his teeth" into 2: wrong.
-        For Each m In {(8, 1), (7, 3), (6, 2), (10, 4), (9, 5)}
-            trascina(f, l1_t(m.Item1), l1_t(m.Item2).Left + 100, l1_t(m.Item2).Top + 15, AddressOf blocchi_25)
-        Next
-        Assert.Equal(l1_t(1).Left + 100, l1_t(8).Left + l1_t(8).Width \ 2)
-        f.ok.PerformClick() : blocchi_25()
-        Assert.Equal("99", f.punti.Text)
-        ' Swapped back: the order is right.
-        trascina(f, l1_t(7), l1_t(2).Left + 110, l1_t(2).Top + 20, AddressOf blocchi_25)
-        trascina(f, l1_t(6), l1_t(3).Left + 100, l1_t(3).Top + 15, AddressOf blocchi_25)
-        f.ok.PerformClick() : blocchi_25()
-        Assert.Equal("99", f.punti.Text)
-        Assert.Equal(5, sotto_es)
+    Sub Lesson_21_shares_eggs_in_rows_from_Start_to_End()
+        Dim f = apri(21)
+        gioca(f, "m 2 !", "m 1-6 9-14", "s 12 2 2 6 6", "m 1-7 9-15", "s 14 2 2 7 7", "s 10 2 2 5 5", "s 8 2 2 4 4",
+              "d 1-3 9-12 !", "e 12", "s 6 2 3", "d 1-7 9-15", "s 14 2 7", "d 1-5 9-13 17-21", "s 15 3 5", "d 1-7 9-15 17-23", "s 21 3 7",
+              "d 1-3 9-11", "c 1 5 9", "d 1-6 9-14 17-22", "c 1 5 9")
+        Assert.Equal("98", IO.File.ReadAllLines("voti.txt")(20))
     End Sub
 
-    ' Lesson 25, exercise 1, item 4: the oval blocks, "Start" and "End", are picked with a click.
     <Fact>
-    Sub Blocks_picked_with_a_click_end_the_item_when_all_are_right()
-        Dim f = prepara(25, {5, 1, 5, 1}, Sub() If sotto_es = 1 Then att_risposte_l1({1, 5}, False) Else att_risposte_l1(0, 0))
-        ne = 4
-        Dim testi = {"Start", "Luca gets out of bed", "He brushes his teeth", "He gets dressed", "End"}
-        For a = 1 To 5
-            colloca(l1_t(a), a - 1, 30, 200, 26, calc_posy(130, 95, 5, 1))
-            l1_t(a).Text = testi(a - 1)
-        Next
-        For Each n In {2, 1, 5}
-            f.l1_MouseDown(l1_t(n), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-            att_risposte_l1(0, 0)
-        Next
-        Assert.Equal("99", f.punti.Text)
-        Assert.Equal(Color.Yellow, l1_t(1).BackColor)
-        Assert.NotEqual(Color.Yellow, l1_t(2).BackColor)
-        Assert.Equal("Continue", f.inizio.Text)
-        f.inizio.PerformClick() : att_risposte_l1(0, 0)
-        Assert.Equal((1, 5, 1), (esercx, ne, sotto_es))
+    Sub Lesson_24_shares_with_a_remainder_from_Start_to_End()
+        Dim f = apri(24)
+        Dim divisioni = {(7, 3), (13, 2), (13, 3), (14, 3), (17, 3), (15, 4), (28, 5), (34, 5), (34, 6), (47, 6), (40, 7), (48, 7)}
+        gioca(f, {"m 1-6 9-14", "s 13 2 6 1", "s 11 2 5 1", "d 1-5 9-13 17-20 !", "d 21", "s 17 3 5 2", "d 1-3 9-11", "c 1 4",
+                  "d 1-6 9-14 17-22", "c 1 4"}.Concat(divisioni.Select(Function(d) "g " & d.Item1 \ d.Item2 & d.Item1 Mod d.Item2 & "r")).ToArray())
+        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(23))
+    End Sub
+
+    <Fact>
+    Sub Lesson_41_gives_two_eggs_a_child_from_Start_to_End()
+        Dim f = apri(41)
+        gioca(f, "m 2-12 !", "m 1-12", "s 12 2 2 6 6", "m 1-14", "s 14 2 2 7 7", "s 10 2 2 5 5", "s 8 2 2 4 4",
+              "d 1-6", "s 6 2 3", "d 1-14", "s 14 2 7", "d 1-15", "s 15 3 5", "d 1-21", "s 21 3 7",
+              "d 1-6", "c 1 6 8", "d 1-18", "c 1 6 8")
+        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(40))
     End Sub
 End Class
