@@ -12,6 +12,7 @@ Partial Module att_risp
     ''' whatever it holds.
     ''' </summary>
     Sub att_risposte_l1(risposte, segno)
+        attiva.voce_l1 = attiva.voce_attuale()
         Select Case sotto_es
             Case 1
                 risp_l1.Clear()

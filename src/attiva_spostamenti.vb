@@ -4,6 +4,17 @@ Partial Module attiva
     Private spost_preso As Control
     Private spost_dx, spost_dy As Integer
 
+    ' The item whose checker takes presses on the labels of l1_t (att_spost_l1, att_risposte_l1); on
+    ' the others, MainForm hands a press on a label to the picture under it.
+    Friend voce_l1 As String
+
+    ''' <summary>
+    ''' The open item, as lesson/exercise/item.
+    ''' </summary>
+    Friend Function voce_attuale() As String
+        Return n_intervento & "/" & esercx & "/" & ne
+    End Function
+
     ''' <summary>
     ''' Lets the pupil drag the pictures of pt whose indices are listed, with the left button, and
     ''' drop them anywhere; the lesson checks where they lie when "ok" (Enter) comes. The lesson calls
@@ -18,6 +29,7 @@ Partial Module attiva
     ''' flowchart).
     ''' </summary>
     Sub att_spost_l1(elenco)
+        voce_l1 = voce_attuale()
         spost(l1_t, "l1", elenco)
     End Sub
 

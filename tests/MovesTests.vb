@@ -64,8 +64,8 @@ Public Class MovesTests
 
     ' Plays a lesson's items in order, one step each: Start (or Continue, Proceed) and then what the
     ' pupil does: "-" nothing (a screen to look at), "m" the eggs pt(17), pt(18)... dragged into the
-    ' boxes listed and Enter, "d" a left click on each box listed (an egg drawn in it) and Enter,
-    ' "e" a right click on each (the egg rubbed out) and Enter, "s" the answers typed in the tags
+    ' boxes listed and Enter, "d" a left click on the middle of each box listed (an egg drawn in it) and Enter,
+    ' "e" a right click there (the egg rubbed out) and Enter, "s" the answers typed in the tags
     ' tt(1), tt(2)..., "c" the buttons listed clicked, "g" keys typed on the grid, "f" the labels of
     ' l1_t listed clicked, "t" the labels listed moved into the blocks l1_t(1), l1_t(2)... and Enter.
     ' A step ending in "!" is a mistake: it must cost a point, and the item goes on with the next step.
@@ -86,7 +86,7 @@ Public Class MovesTests
                     f.ok.PerformClick()
                 Case "d", "e"
                     For Each k In n
-                        f.pt_MouseDown(pt(k), New MouseEventArgs(If(parti(0) = "d", MouseButtons.Left, MouseButtons.Right), 1, 0, 0, 0))
+                        premi(f, pt(k), If(parti(0) = "d", MouseButtons.Left, MouseButtons.Right))
                     Next
                     f.ok.PerformClick()
                 Case "s"
@@ -103,7 +103,7 @@ Public Class MovesTests
                     Next
                 Case "f"
                     For Each k In n
-                        f.l1_MouseDown(l1_t(k), New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                        premi(f, l1_t(k), MouseButtons.Left)
                     Next
             End Select
             If sbaglio Then
@@ -118,6 +118,21 @@ Public Class MovesTests
 
     Private Shared ReadOnly tasto As Reflection.MethodInfo =
         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    ' A press of the mouse button at the middle of control m, on what the pupil finds there: the
+    ' topmost control under the pointer takes it (a disabled one leaves it to the form).
+    Private Sub premi(f As MainForm, m As Control, tasto As MouseButtons)
+        Dim p As New Point(m.Left + m.Width \ 2, m.Top + m.Height \ 2), e As New MouseEventArgs(tasto, 1, p.X, p.Y, 0)
+        Cursor.Position = f.PointToScreen(p)
+        Dim c = f.GetChildAtPoint(p, GetChildAtPointSkip.Invisible)
+        If Not c.Enabled Then
+            GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {e})
+        ElseIf TypeOf c Is PictureBox Then
+            f.pt_MouseDown(c, e)
+        Else
+            f.l1_MouseDown(c, e)
+        End If
+    End Sub
 
     ' Lessons 25 (FlowchartExercises) and 55 (ExerciseRunner16): a flowchart to read, its blocks
     ' picked with clicks, then its sentences moved back into the empty blocks; the same for a second
