@@ -13,11 +13,15 @@ Partial Module prep_la
     ''' <summary>
     ''' Labels of l1_t, one per text, after those the screen already shows: heights, widths, texts,
     ''' lefts, tops, fonts, alignment of the text (1 left, 2 centre, 3 right), border (1 shows it),
-    ''' text colours and backgrounds.
+    ''' text colours and backgrounds. The text stands at the top of its label: the lessons put what
+    ''' goes with a label (the choice buttons under a question, a denominator under its numerator)
+    ''' right under its first line.
     ''' </summary>
     Sub p_l1_11(alt, larg, testi, posx, posy, fonts, allinea, bordo, colore, sfondo)
         For i = 0 To UBound(testi)
-            scritta(l1_t(prossimo(l1_t)), i, alt, larg, testi, posx, posy, fonts, allinea, bordo, colore, sfondo)
+            Dim l As Label = l1_t(prossimo(l1_t))
+            scritta(l, i, alt, larg, testi, posx, posy, fonts, allinea, bordo, colore, sfondo)
+            l.TextAlign = Choose(Math.Max(1, Math.Min(3, Val(elem(allinea, i)))), ContentAlignment.TopLeft, ContentAlignment.TopCenter, ContentAlignment.TopRight)
         Next
     End Sub
 
