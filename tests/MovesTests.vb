@@ -64,11 +64,12 @@ Public Class MovesTests
 
     ' Plays a lesson's items in order, one step each: Start (or Continue, Proceed) and then what the
     ' pupil does: "-" nothing (a screen to look at), "m" the eggs pt(17), pt(18)... dragged into the
-    ' boxes listed and Enter, "d" a left click on the middle of each box listed (an egg drawn in it) and Enter,
-    ' "e" a right click there (the egg rubbed out) and Enter, "s" the answers typed in the tags
-    ' tt(1), tt(2)..., "c" the buttons listed clicked, "g" keys typed on the grid, "f" the labels of
-    ' l1_t listed clicked, "t" the labels listed moved into the blocks l1_t(1), l1_t(2)... and Enter.
-    ' A step ending in "!" is a mistake: it must cost a point, and the item goes on with the next step.
+    ' boxes listed and Enter, "d" a left click on the middle of each box listed (an egg drawn in it)
+    ' and Enter, "e" a right click there (the egg rubbed out) and Enter, "s" the answers typed in the
+    ' tags tt(1), tt(2)..., "c" the buttons listed clicked, "g" keys typed on the grid, "f" the labels
+    ' of l1_t listed clicked, "t" the labels listed moved into the blocks l1_t(1), l1_t(2)... and
+    ' Enter. A step ending in "!" is a mistake: it must cost a point, and the item goes on with the
+    ' next step.
     Private Sub gioca(f As MainForm, ParamArray passi() As String)
         Dim sbaglio = False
         f.Location = Point.Empty
@@ -121,8 +122,8 @@ Public Class MovesTests
 
     ' A press of the mouse button at the middle of control m, on what the pupil finds there: the
     ' topmost control under the pointer takes it (a disabled one leaves it to the form).
-    Private Sub premi(f As MainForm, m As Control, tasto As MouseButtons)
-        Dim p As New Point(m.Left + m.Width \ 2, m.Top + m.Height \ 2), e As New MouseEventArgs(tasto, 1, p.X, p.Y, 0)
+    Private Sub premi(f As MainForm, m As Control, bottone As MouseButtons)
+        Dim p As New Point(m.Left + m.Width \ 2, m.Top + m.Height \ 2), e As New MouseEventArgs(bottone, 1, p.X, p.Y, 0)
         Cursor.Position = f.PointToScreen(p)
         Dim c = f.GetChildAtPoint(p, GetChildAtPointSkip.Invisible)
         If Not c.Enabled Then
