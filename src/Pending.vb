@@ -2,35 +2,7 @@
 ' "Until every module compiles"): entrata still calls their prep_int and ritorno_int, which do
 ' nothing here. Each issue that brings a module into the build deletes its placeholder.
 
-Module ExerciseRunner7
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
 Module ExerciseRunner8
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseModule5
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module FlowchartExercises
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
-Module ExerciseRunner14
     Sub prep_int()
     End Sub
     Sub ritorno_int()
@@ -43,11 +15,3 @@ Module ExerciseForm
     Sub ritorno_int()
     End Sub
 End Module
-
-Module ExerciseRunner16
-    Sub prep_int()
-    End Sub
-    Sub ritorno_int()
-    End Sub
-End Module
-
