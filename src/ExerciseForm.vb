@@ -81,6 +81,7 @@ Module ExerciseForm
                                 GameHelpers.errore()
                                 sotto_es = 2
                             Else
+                                GameHelpers.esatto()
                                 ExercisePresenter.p_inizio(5, True)
                             End If
                         End If
@@ -182,7 +183,12 @@ Module ExerciseForm
                             For a = 0 To UBound(vuoti)
                                 If pt(vuoti(a)).Visible = False Then n_v += 1
                             Next
-                            If n_d = 20 And n_v = 12 Then ExercisePresenter.p_inizio(3, True) Else GameHelpers.errore()
+                            If n_d = 20 And n_v = 12 Then
+                                GameHelpers.esatto()
+                                ExercisePresenter.p_inizio(3, True)
+                            Else
+                                GameHelpers.errore()
+                            End If
                         End If
                     Case 3
                         If GameHelpers.memorizza(, , , , , , , , , , , True) = "inizio" Then GameHelpers.fine()
@@ -280,7 +286,12 @@ Module ExerciseForm
                             For a = 0 To UBound(vuoti)
                                 If pt(vuoti(a)).Visible = False Then n_v += 1
                             Next
-                            If n_d = 10 And n_v = 6 Then ExercisePresenter.p_inizio(3, True) Else GameHelpers.errore()
+                            If n_d = 10 And n_v = 6 Then
+                                GameHelpers.esatto()
+                                ExercisePresenter.p_inizio(3, True)
+                            Else
+                                GameHelpers.errore()
+                            End If
                         End If
                     Case 3
                         If GameHelpers.memorizza(, , , , , , , , , , , True) = "inizio" Then GameHelpers.fine()

@@ -80,6 +80,7 @@ Module ExerciseRunner8
                                 GameHelpers.errore()
                                 sotto_es = 2
                             Else
+                                GameHelpers.esatto()
                                 ExercisePresenter.p_inizio(5, True)
                             End If
                         End If
@@ -185,7 +186,12 @@ Module ExerciseRunner8
                             For a = 0 To UBound(vuoti)
                                 If pt(vuoti(a)).Visible = False Then n_v += 1
                             Next
-                            If n_d = 20 And n_v = 12 Then ExercisePresenter.p_inizio(3, True) Else GameHelpers.errore()
+                            If n_d = 20 And n_v = 12 Then
+                                GameHelpers.esatto()
+                                ExercisePresenter.p_inizio(3, True)
+                            Else
+                                GameHelpers.errore()
+                            End If
                         End If
                     Case 3
                         If GameHelpers.memorizza(, , , , , , , , , , , True) = "inizio" Then GameHelpers.fine()
@@ -285,7 +291,12 @@ Module ExerciseRunner8
                             For a = 0 To UBound(vuoti)
                                 If pt(vuoti(a)).Visible = False Then n_v += 1
                             Next
-                            If n_d = 28 And n_v = 4 Then ExercisePresenter.p_inizio(3, True) Else GameHelpers.errore()
+                            If n_d = 28 And n_v = 4 Then
+                                GameHelpers.esatto()
+                                ExercisePresenter.p_inizio(3, True)
+                            Else
+                                GameHelpers.errore()
+                            End If
                         End If
                     Case 3
                         If GameHelpers.memorizza(, , , , , , , , , , , True) = "inizio" Then GameHelpers.fine()
@@ -303,7 +314,7 @@ Module ExerciseRunner8
                                 larg = {550},
                                 note = {"28 : 4 = 7", "In this division, what does the number 7 indicate?", "In this division, what does the number 28 indicate?", "In this division, what does the number 4 indicate?"},
                                 posx = GameHelpers.calc_posx(10, 0, 4, 1),
-                                posy = GameHelpers.calc_posy(358, 60, 4, 1),
+                                posy = {350, 395, 450, 505},
                                 font = {New Font("arial", 22 * rsh, FontStyle.Bold), New Font("arial", 12 * rsh, FontStyle.Bold), New Font("arial", 12 * rsh, FontStyle.Bold), New Font("arial", 12 * rsh, FontStyle.Bold)},
                                 cm = {1},
                                 colore = {Color.Red, Color.Blue, Color.Blue, Color.Blue},
@@ -313,8 +324,8 @@ Module ExerciseRunner8
                                             "The number of little hearts to share.", "The number of children among whom to share them.", "The number of little hearts received by each child.",
                                             "The number of little hearts to share.", "The number of children among whom to share them.", "The number of little hearts received by each child."}
                             posx = GameHelpers.calc_posx(2, 185, 3, 3)
-                            posy = GameHelpers.calc_posy(438, 60, 3, 3)
-                            prep_cb.p_c_6({38}, {183}, posx, posy, 8, risposte)
+                            posy = GameHelpers.calc_posy(413, 55, 3, 3)
+                            prep_cb.p_c_6({36}, {183}, posx, posy, 8, risposte)
                             ' 7 is what each child received (button 3 of the first row), 28 the
                             ' hearts to share (button 1 of the second: 4), 4 the children (button
                             ' 2 of the third: 8).
