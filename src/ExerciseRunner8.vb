@@ -1,6 +1,6 @@
 ''' <summary>
-''' Division 2: sharing shown with arrays, one row of boxes per child, among more children than in
-''' lesson 21, and the division that the sharing writes.
+''' Division 2: sharing shown with arrays, one row of boxes per child, among three or four children,
+''' and the division that the sharing writes.
 ''' </summary>
 Module ExerciseRunner8
 
