@@ -35,18 +35,7 @@ Module Intervention00
 
     Public Sub prep_int()
 
-        eserc(1) = 1
-        For a = 2 To 12
-            eserc(a) = 0
-        Next
-
-        ult_eserc = 1
-        esercx = 1
-
-        ne = 1
-        sotto_es = 1
-        sotto_sotto_es = 1
-        numi = 0
+        StartupIntervention.prep_contatori()
 
         pagina = 1
         prep_intervento()

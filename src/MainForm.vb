@@ -170,4 +170,91 @@ Public Class MainForm
         If sender IsNot Me AndAlso sender.Tag = "marcato" AndAlso sender.Bounds.Contains(punto) Then Return sender
         Return Nothing
     End Function
+
+    ' Labels of l2_t: a press reaches the screen as kind "l2", 9th = index in l2_t, 14th "mousedown",
+    ' 8th the button, 10th/11th the pointer in form client coordinates. Labels that the join builders
+    ' tag "ass" also report the pointer moving with the left button held and its release, so that a
+    ' card can be dragged next to its partner.
+    Friend Sub l2_MouseDown(sender As Object, e As MouseEventArgs)
+        registra("l2", Array.IndexOf(l2_t, sender), "mousedown", e.Button, Nothing, punto_l2(sender, e))
+    End Sub
+
+    Friend Sub l2_MouseMove(sender As Object, e As MouseEventArgs)
+        If sender.Tag = "ass" AndAlso e.Button = MouseButtons.Left Then
+            registra("l2", Array.IndexOf(l2_t, sender), "mousemove", e.Button, Nothing, punto_l2(sender, e))
+        End If
+    End Sub
+
+    Friend Sub l2_MouseUp(sender As Object, e As MouseEventArgs)
+        If sender.Tag = "ass" Then registra("l2", Array.IndexOf(l2_t, sender), "mouseup", e.Button, Nothing, punto_l2(sender, e))
+    End Sub
+
+    ' The pointer of a label's mouse event in the form's client coordinates.
+    Private Function punto_l2(sender As Control, e As MouseEventArgs) As Point
+        Return PointToClient(sender.PointToScreen(e.Location))
+    End Function
+
+    ' A press on the form itself (the lessons' disabled cells pass theirs to it) leaves the focus
+    ' where it was, as on Windows: Mono would move it to the form's first control that can take it
+    ' (Return, while Start is disabled), and the Enter that ends a colouring would press Return.
+    Private Sub MainForm_fuoco(sender As Object, e As EventArgs) Handles MyBase.Load
+        SetStyle(ControlStyles.Selectable, False)
+    End Sub
+
+    ' The labels of l1_t (sentences moved into a flowchart, blocks clicked): kind "l1", 9th = index in
+    ' l1_t, 14th "mousedown"/"mousemove"/"mouseup", 8th button, 10th/11th pointer X/Y in form client
+    ' coordinates, as for the pictures of pt. carica_l1_t joins them. Only the items whose checker
+    ' takes the labels (attiva.att_spost_l1, att_risp.att_risposte_l1) read them; on any other item
+    ' a label is only writing, and a press on it goes to the picture of pt under the pointer, if
+    ' any (a child's name written over the first box of its row): the label's moves and release
+    ' then follow that picture too.
+    Private l1_sotto As Control
+
+    Friend Sub l1_MouseDown(sender As Object, e As MouseEventArgs)
+        l1_sotto = Nothing
+        If attiva.voce_l1 <> attiva.voce_attuale() Then
+            Dim punto = PointToClient(Cursor.Position)
+            For Each c As Control In Controls
+                If c.Visible AndAlso c.Enabled AndAlso c.Bounds.Contains(punto) AndAlso Array.IndexOf(pt, c) > 0 Then
+                    l1_sotto = c
+                    Exit For
+                End If
+            Next
+        End If
+        If l1_sotto IsNot Nothing Then
+            pt_MouseDown(l1_sotto, e)
+        Else
+            registra("l1", Array.IndexOf(l1_t, sender), "mousedown", e.Button, Nothing, PointToClient(Cursor.Position))
+        End If
+    End Sub
+
+    Friend Sub l1_MouseMove(sender As Object, e As MouseEventArgs)
+        If l1_sotto IsNot Nothing Then
+            pt_MouseMove(l1_sotto, e)
+        Else
+            registra("l1", Array.IndexOf(l1_t, sender), "mousemove", e.Button, Nothing, PointToClient(Cursor.Position))
+        End If
+    End Sub
+
+    Friend Sub l1_MouseUp(sender As Object, e As MouseEventArgs)
+        If l1_sotto IsNot Nothing Then
+            pt_MouseUp(l1_sotto, e)
+            l1_sotto = Nothing
+        Else
+            registra("l1", Array.IndexOf(l1_t, sender), "mouseup", e.Button, Nothing, PointToClient(Cursor.Position))
+        End If
+    End Sub
+
+    ' A press on a disabled picture (a card's cover, which the lesson disables once it shows it)
+    ' reaches the form: it goes to the enabled picture of pt under the pointer, the card beneath,
+    ' as if pressed on it.
+    Private Sub coperta_MouseDown(sender As Object, e As MouseEventArgs) Handles MyBase.MouseDown
+        Dim punto = PointToClient(Cursor.Position)
+        For Each c As Control In Controls
+            If c.Visible AndAlso c.Enabled AndAlso c.Bounds.Contains(punto) AndAlso Array.IndexOf(pt, c) > 0 Then
+                pt_MouseDown(c, e)
+                Exit For
+            End If
+        Next
+    End Sub
 End Class

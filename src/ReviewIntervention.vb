@@ -1,32 +1,8 @@
 Module ReviewIntervention
 
-    ''' <summary>
-    ''' The marks screen's one button, ct(1) 'Close', leads back to the start screen.
-    ''' </summary>
-    Private Sub esercizio01()
-        Dim np_b = memorizza(, , , , , , , , , , , True)
-        Dim np_c = memorizza(, , , , , , , , True)
-        If np_b = "c" And np_c = 1 Then
-            n_intervento = -1
-            scarica_tutto()
-            entrata.comincia()
-        End If
-    End Sub
-
     Public Sub prep_int()
 
-        eserc(1) = 1
-        For a = 2 To 12
-            eserc(a) = 0
-        Next
-
-        ult_eserc = 1
-        esercx = 1
-
-        ne = 1
-        sotto_es = 1
-        sotto_sotto_es = 1
-        numi = 0
+        StartupIntervention.prep_contatori()
 
         prep_intervento()
 
@@ -75,7 +51,7 @@ Module ReviewIntervention
     End Sub
 
     Public Sub ritorno_int()
-        esercizio01()
+        StartupIntervention.chiudi()
     End Sub
 
 End Module

@@ -61,18 +61,7 @@ Module StartupIntervention
 
         n_identificativo_vero = identificativo()
 
-        eserc(1) = 1
-        For a = 2 To 12
-            eserc(a) = 0
-        Next
-
-        ult_eserc = 1
-        esercx = 1
-
-        ne = 1
-        sotto_es = 1
-        sotto_sotto_es = 1
-        numi = 0
+        prep_contatori()
 
         prep_intervento()
 
@@ -90,6 +79,36 @@ Module StartupIntervention
         lf = {New Font("arial", 14 * rsh, FontStyle.Bold)}
         prep_cb.p_c({45}, {300}, lt, calc_posx(250, 0, 7), calc_posy(140, 55, 7), {Color.LightGray}, lf)
 
+    End Sub
+
+    ''' <summary>
+    ''' The counters of a screen without exercises (this one and the screens it opens): one exercise of
+    ''' one item, at its first step.
+    ''' </summary>
+    Sub prep_contatori()
+        eserc(1) = 1
+        For a = 2 To 12
+            eserc(a) = 0
+        Next
+
+        ult_eserc = 1
+        esercx = 1
+
+        ne = 1
+        sotto_es = 1
+        sotto_sotto_es = 1
+        numi = 0
+    End Sub
+
+    ''' <summary>
+    ''' The screens the start screen opens for reading: their one button, ct(1) 'Close', leads back to it.
+    ''' </summary>
+    Sub chiudi()
+        If memorizza(, , , , , , , , , , , True) = "c" And memorizza(, , , , , , , , True) = 1 Then
+            n_intervento = -1
+            scarica_tutto()
+            entrata.comincia()
+        End If
     End Sub
 
     Public Sub ritorno_int()
