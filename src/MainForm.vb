@@ -212,15 +212,7 @@ Public Class MainForm
 
     Friend Sub l1_MouseDown(sender As Object, e As MouseEventArgs)
         l1_sotto = Nothing
-        If attiva.voce_l1 <> attiva.voce_attuale() Then
-            Dim punto = PointToClient(Cursor.Position)
-            For Each c As Control In Controls
-                If c.Visible AndAlso c.Enabled AndAlso c.Bounds.Contains(punto) AndAlso Array.IndexOf(pt, c) > 0 Then
-                    l1_sotto = c
-                    Exit For
-                End If
-            Next
-        End If
+        If attiva.voce_l1 <> attiva.voce_attuale() Then l1_sotto = pt_sotto()
         If l1_sotto IsNot Nothing Then
             pt_MouseDown(l1_sotto, e)
         Else
@@ -249,12 +241,16 @@ Public Class MainForm
     ' reaches the form: it goes to the enabled picture of pt under the pointer, the card beneath,
     ' as if pressed on it.
     Private Sub coperta_MouseDown(sender As Object, e As MouseEventArgs) Handles MyBase.MouseDown
+        Dim c As Control = pt_sotto()
+        If c IsNot Nothing Then pt_MouseDown(c, e)
+    End Sub
+
+    ' The shown, enabled picture of pt under the pointer, the one on top; or Nothing.
+    Private Function pt_sotto() As Control
         Dim punto = PointToClient(Cursor.Position)
         For Each c As Control In Controls
-            If c.Visible AndAlso c.Enabled AndAlso c.Bounds.Contains(punto) AndAlso Array.IndexOf(pt, c) > 0 Then
-                pt_MouseDown(c, e)
-                Exit For
-            End If
+            If c.Visible AndAlso c.Enabled AndAlso c.Bounds.Contains(punto) AndAlso Array.IndexOf(pt, c) > 0 Then Return c
         Next
-    End Sub
+        Return Nothing
+    End Function
 End Class
