@@ -77,6 +77,7 @@ Public Class ScreensTests
         Assert.Contains("Lesson 1 ", f.rtb.Text)
         Assert.Contains("Lesson 60 ", f.rtb.Text)
         Assert.DoesNotContain("f.i.n.e", f.rtb.Text)
+        Assert.DoesNotContain("not in this version", f.rtb.Text)
         chiudi_verso_inizio(f, 1)
     End Sub
 End Class
