@@ -4,6 +4,8 @@ Public Class AccessCodeTests
         Dim f = avvia()
         Assert.Equal(-1, n_intervento)
         Assert.True(f.Visible)
+        ' No border or title bar: the client area is the whole window, which opens maximized.
+        Assert.Equal(f.Size, f.ClientSize)
         Assert.Equal({"Lessons", "Objectives", "Marks", "Access code", "Instructions", "Worksheets", "Close"},
                      Enumerable.Range(1, 7).Select(Function(i) ct(i).Text).ToArray())
         Assert.True(ct(7).Visible)
