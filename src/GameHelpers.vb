@@ -122,7 +122,6 @@ Module GameHelpers
     ''' </summary>
     Sub esatto()
         MainForm.esatt.Text = "Exact"
-        MainForm.esatt.BackColor = Color.LightGreen
         MainForm.esatt.Visible = True
         MainForm.temporizz2.Enabled = True
     End Sub
@@ -133,7 +132,6 @@ Module GameHelpers
     Sub errore()
         If MainForm.punti.Text > 0 Then MainForm.punti.Text = MainForm.punti.Text - 1
         MainForm.esatt.Text = "Wrong"
-        MainForm.esatt.BackColor = Color.Salmon
         MainForm.esatt.Visible = True
         MainForm.temporizz2.Enabled = True
     End Sub

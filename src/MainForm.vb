@@ -8,7 +8,8 @@ Public Class MainForm
 
     Friend WithEvents inizio, rit, ok As New Button
     Friend Button2 As New Button
-    Friend punti, esatt, val, esercit, conta_es, spieg, porta_cons As New Label
+    Friend punti, val, esercit, conta_es, spieg, porta_cons As New Label
+    Friend WithEvents esatt As New Label
     Friend t_spieg As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical}
     Friend rtb As New RichTextBox With {.ReadOnly = True}
     Friend rtbm As New RichTextBox
@@ -74,6 +75,11 @@ Public Class MainForm
         n_intervento = If(n_intervento > 0, 0, -1)
         scarica_tutto()
         entrata.comincia()
+    End Sub
+
+    ' The colour of esatt follows its word: green for "Exact", salmon for "Wrong", the form's own when empty.
+    Private Sub esatt_TextChanged(sender As Object, e As EventArgs) Handles esatt.TextChanged
+        esatt.BackColor = If(esatt.Text = "Exact", Color.LightGreen, If(esatt.Text = "Wrong", Color.Salmon, BackColor))
     End Sub
 
     Private Sub temporizz2_Tick(sender As Object, e As EventArgs) Handles temporizz2.Tick

@@ -75,6 +75,7 @@ Public Class MovesTests
         f.Location = Point.Empty
         For Each passo In passi
             If Not sbaglio Then f.inizio.PerformClick()
+            Dim dopo_sbaglio = sbaglio
             sbaglio = passo.EndsWith("!")
             Dim parti = passo.TrimEnd("!"c, " "c).Split(" "c), punti = CInt(f.punti.Text), n = If("mtdecf".Contains(parti(0)), numeri(parti.Skip(1)), {})
             Select Case parti(0)
@@ -112,6 +113,8 @@ Public Class MovesTests
                 Assert.Equal("Wrong", f.esatt.Text)
             Else
                 Assert.Contains(f.inizio.Text, {"Continue", "Proceed", "End"})
+                ' Right after "Wrong", "Exact" shows on green, not on the salmon of "Wrong".
+                If dopo_sbaglio Then Assert.Equal(Color.LightGreen, f.esatt.BackColor)
             End If
         Next
         Assert.Equal("End", f.inizio.Text)
