@@ -20,9 +20,8 @@ Public Class MainForm
     Public Sub New()
         Text = "Math exercises"
         BackColor = Color.LightSteelBlue
-        ' No border or title bar, and maximized: the client area is the whole screen the layout scales to.
+        ' No border or title bar: maximized by the screens, the client area is the whole screen the layout scales to.
         FormBorderStyle = FormBorderStyle.None
-        WindowState = FormWindowState.Maximized
         KeyPreview = True
         For Each c As Control In {inizio, rit, ok, Button2, punti, esatt, val, esercit, conta_es, spieg, porta_cons, t_spieg, rtb, rtbm, curs, p}
             c.Visible = False
