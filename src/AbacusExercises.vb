@@ -691,7 +691,7 @@ Module AbacusExercises
                             Dim dim_font_dato = {2, 3, 3, 2, 4}
                             Dim pos_r As Integer() = New Integer(0) {}
                             Dim posizioni_r = {t2, t3}
-                            Dim dim_p_r = {1, 3}
+                            Dim dim_p_r = {2, 3}
                             Dim xris = 9, yris = 5
                             Dim tipo_rist = 0
                             ' The 9 and 5 here match the 9 and 5 given to p_operaz in step 1 of
