@@ -234,7 +234,7 @@ Module ExerciseController4
                     ' row 3.
                     prep_operaz.p_operaz(300, 300, 30, 30, 6, 5, {"2", "5", "x", "8", "="}, {3, 4, 5, 4, 5}, {2, 2, 2, 3, 3}, {2}, {4}, {4}, 18, 1)
                     ' Expected digits units first: "0", "0", "2" at columns 4, 3, 2 read as 200.
-                    attiva.att_operaz_2({"0", "0", "2"}, {4, 3, 2}, {4, 4, 4}, {6}, New Object() {"Write the result"}, {0}, 6, 5, 1)
+                    attiva.att_operaz_2({"0", "0", "2"}, {4, 3, 2}, {4, 4, 4}, {0}, New Object() {"Write the result"}, {0}, 6, 5, 1)
                 End If
 
             ElseIf variabili_public.sotto_es > 1 Then  ' --------------------------------------------------
