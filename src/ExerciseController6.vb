@@ -5,8 +5,8 @@
 Module ExerciseController6
 
     ''' <summary>
-    ''' mv and mw are cleared after every Record. mx counts recorded trials and ends the stage at
-    ''' 24.
+    ''' mv and mw are cleared after every Record and Shuffle. mx counts recorded trials and ends the
+    ''' stage at 24.
     ''' </summary>
     Private mv, mw, mx As Integer 'v = numero prima trovato; w = numero di carte girate e visualizzate in una sessione di scoperta; x = numero di prove
     ''' <summary>
@@ -124,6 +124,8 @@ Module ExerciseController6
                             ' The covers are raised before the shuffle, so the pupil never sees
                             ' the new order face up.
                             mescola_carte(lista)
+                            mv = 0
+                            mw = 0
                             ct(1).Enabled = False
                         End If
                     End If
@@ -372,6 +374,8 @@ Module ExerciseController6
                                 pt(UBound(lista) + 1 + a + 1).BringToFront()
                             Next a
                             mescola_carte(lista)
+                            m_y = 0
+                            mz = 0
                             ct(1).Enabled = False
                         End If
                     End If

@@ -171,12 +171,17 @@ Public Class ChartsTests
             f.inizio.PerformClick()
             ' 24 trials: shuffle, turn a card (a different cover each time), record it; the pupil
             ' counts the king (picture 291) and the jester (292) as they come.
-            Dim re = 0, giullare = 0
+            Dim re = 0, giullare = 0, vista = 0
             For prova = 1 To 24
+                ' In the second trial the card turned in the first is clicked again before the
+                ' shuffle; only the other card, turned after it, is recorded.
+                If prova = 2 Then gira(f, vista)
                 clic_ct(f, 1)
                 Dim c = carte + 1 + prova Mod carte
+                If prova = 2 Then c = Enumerable.Range(carte + 1, carte).First(Function(n) pt(n).Location <> pt(vista).Location)
                 gira(f, c)
                 Dim carta = Enumerable.Range(1, carte).Single(Function(n) pt(n).Location = pt(c).Location)
+                vista = carta
                 If pt(carta).Image Is mag_imm_picturebox(291).Image Then re += 1
                 If pt(carta).Image Is mag_imm_picturebox(292).Image Then giullare += 1
                 clic_ct(f, 2)
@@ -188,6 +193,7 @@ Public Class ChartsTests
                 Assert.Equal("99", f.punti.Text)
             End If
             rispondi(f, 1, re, giullare)
+            Assert.Equal("Exact", f.esatt.Text)
         Next
         ' Exercises 3 and 4: the right button of each question's three, by its text.
         For Each risposte In {({"2", "1", "6", "1", "Nel primo", "1 su 6"}),
