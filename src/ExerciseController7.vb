@@ -204,7 +204,7 @@ Module ExerciseController7
                             att_scrivi_etich_mult_t2_3({"124-38", "124-38="}, 1, True)
                         End If
                     Case Is > 1
-                        att_scrivi_etich_mult_t2_3(Nothing, 1, True)
+                        att_scrivi_etich_mult_t2_3({"124-38", "124-38="}, 1, True)
                 End Select
             Case 3
                 Select Case sotto_es
