@@ -231,7 +231,7 @@ Module ExerciseModule3
                                 att_operaz_2({"1", "2", "4", "-", "6", "8", "=", "6", "5", "-"}, {2, 3, 4, 5, 3, 4, 5, 4, 3, 2}, {2, 2, 2, 2, 3, 3, 3, 4, 4, 4}, {7}, New Object() {"put a dash"}, {9}, 5, 5, 0)
                         End Select
                     Case > 1
-                        att_operaz_2({"1", "2", "4", "-", "6", "8", "=", "6", "5", "-"}, {2, 3, 4, 5, 3, 4, 5, 4, 3, 2}, {2, 2, 2, 2, 3, 3, 3, 4, 4, 4}, {7}, New Object() {"put a dash"}, {9}, 5, 5, 1)
+                        att_operaz_2({"1", "2", "4", "-", "6", "8", "=", "6", "5", "-"}, {2, 3, 4, 5, 3, 4, 5, 4, 3, 2}, {2, 2, 2, 2, 3, 3, 3, 4, 4, 4}, {7}, New Object() {"put a dash"}, {9}, 5, 5, 0)
                 End Select
             Case = 4
                 Select Case sotto_es
@@ -311,10 +311,10 @@ Module ExerciseModule3
                                 ' using the same layout as the first exercise.
                                 p_operaz(300, 400, 30, 30, 5, 5, {"5", "4", "x", "7", "="}, {3, 4, 5, 4, 5}, {2, 2, 2, 3, 3}, {2}, {4}, {4}, 18, 1)
                                 ' Read right to left this is 8, 7, 3, giving 378 = 54 x 7.
-                                att_operaz_2({"8", "7", "3"}, {4, 3, 2}, {4, 4, 4}, {0}, New Object() {"put a dash"}, {0}, 5, 5, 1)
+                                att_operaz_2({"8", "7", "3"}, {4, 3, 2}, {4, 4, 4}, {0}, New Object() {"Write the result"}, {0}, 5, 5, 1)
                         End Select
                     Case > 1
-                        att_operaz_2({"8", "7", "3"}, {4, 3, 2}, {4, 4, 4}, {0}, New Object() {"put a dash"}, {0}, 5, 5, 1)
+                        att_operaz_2({"8", "7", "3"}, {4, 3, 2}, {4, 4, 4}, {0}, New Object() {"Write the result"}, {0}, 5, 5, 1)
                 End Select
             Case = 4
                 Select Case sotto_es
