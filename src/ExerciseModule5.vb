@@ -109,6 +109,15 @@ Module ExerciseModule5
                             Exit For
                         End If
                     Next
+                    For Each s As Integer In {7, 8, 15, 16}
+                        l1x = v(s).Left + (v(s).Width / 2)
+                        l1y = v(s).Top + (v(s).Height / 2)
+                        For b = 1 To 13
+                            l2x = imm(b + riga).Left + (imm(b + riga).Width / 2)
+                            l2y = imm(b + riga).Top + (imm(b + riga).Height / 2)
+                            If Math.Abs(l2x - l1x) < tol And Math.Abs(l2y - l1y) < tol Then npt = 0
+                        Next
+                    Next
                     ' Any miss sends the item back to dragging instead of ending it.
                     If npt <> 12 Then
                         errore()

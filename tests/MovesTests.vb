@@ -165,9 +165,10 @@ Public Class MovesTests
     Sub Lesson_24_shares_with_a_remainder_from_Start_to_End()
         Dim f = apri(24)
         Dim divisioni = {(7, 3), (13, 2), (13, 3), (14, 3), (17, 3), (15, 4), (28, 5), (34, 5), (34, 6), (47, 6), (40, 7), (48, 7)}
-        gioca(f, {"m 1-6 9-14", "s 13 2 6 1", "s 11 2 5 1", "d 1-5 9-13 17-20 !", "d 21", "s 17 3 5 2", "d 1-3 9-11", "c 1 4",
+        ' The 13th egg in a spare box (box 7) is refused: the remainder stays out of the rows.
+        gioca(f, {"m 7 1-6 9-14 !", "m 1-6 9-14", "s 13 2 6 1", "s 11 2 5 1", "d 1-5 9-13 17-20 !", "d 21", "s 17 3 5 2", "d 1-3 9-11", "c 1 4",
                   "d 1-6 9-14 17-22", "c 1 4"}.Concat(divisioni.Select(Function(d) "g " & d.Item1 \ d.Item2 & d.Item1 Mod d.Item2 & "r")).ToArray())
-        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(23))
+        Assert.Equal("98", IO.File.ReadAllLines("voti.txt")(23))
     End Sub
 
     <Fact>
