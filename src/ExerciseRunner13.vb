@@ -334,7 +334,7 @@ Module ExerciseRunner13
 
                         End Select
                     Case Is > 1
-                        attiva.att_ass_im({4, 1, 5, 3, 2}, True)
+                        attiva.att_ass_im({2, 3, 1, 4}, True)
                 End Select
         End Select
 
