@@ -309,7 +309,7 @@ Module ExerciseRunner16
 
                         End If
                     Case Is > 1
-                        att_risposte_l1({0}, 0)
+                        att_risposte_l1({2, 3, 5, 6}, True)
 
                 End Select
 
@@ -334,7 +334,7 @@ Module ExerciseRunner16
 
                         End If
                     Case Is > 1
-                        att_risposte_l1({0}, 0)
+                        att_risposte_l1({4}, True)
 
                 End Select
 
