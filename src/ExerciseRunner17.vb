@@ -263,7 +263,7 @@ Module ExerciseRunner17
                            New Integer(0) {},
                            New Object() {"Write the result"},
                            New Integer(0) {},
-                           10, 4, 0)
+                           10, 4, 1)
                         End Select
                     Case Is > 1
                         attiva.att_operaz(0, 0, 0, 0, 0, 0, 0, 0, 0)
