@@ -184,7 +184,7 @@ Module ExerciseRunner5
 
                     Case Is > 1
                         Dim qualeo2
-                        qualeo2 = "Write the result"
+                        qualeo2 = "Put a dash"
                         attiva.att_operaz_2({"1", "0", "0", "-", "7", "2", "=", "8", "2", "-"}, {2, 3, 4, 5, 3, 4, 5, 4, 3, 2}, {2, 2, 2, 2, 3, 3, 3, 4, 4, 4}, {7}, {qualeo2}, {9}, 6, 5, 0)
                 End Select
 
@@ -288,7 +288,7 @@ Module ExerciseRunner5
                     Case Is > 1
                         Dim qualeo2
                         qualeo2 = "Put a dash"
-                        attiva.att_operaz_2({"1", "2", "4"}, {4, 3, 2}, {4, 4, 4}, {0}, {qualeo2}, {0}, 6, 5, 0)
+                        attiva.att_operaz_2({"1", "2", "4"}, {4, 3, 2}, {4, 4, 4}, {0}, {qualeo2}, {0}, 6, 5, 1)
                 End Select
 
             Case 4
