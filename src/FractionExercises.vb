@@ -313,6 +313,7 @@ Module FractionExercises
                         If np = "inizio" Then
                             Dim t1 As Object = "These boards are divided into 100 parts, so each part represents 1 hundredth of the whole. Color the part of the board indicated by the decimal fraction written below each one. When you are finished, press 'Enter'."
                             Dim t2 As Object = "To color the squares, move the pointer over them while holding down the left mouse button. To remove the color, hold down the right button."
+                            p_cons8(t1, 95, 14, 12, 0, True, t2, 1)
                             Dim sing1 = 20
                             Dim top = 130
                             Dim font_piccolo = 3

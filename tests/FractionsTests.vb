@@ -128,6 +128,7 @@ Public Class FractionsTests
         Dim risposte = {"", "", "", "10 100 greater left", "equal equal greater equal", "10 30 70", "1 4 6"}
         For es = 0 To 6
             f.inizio.PerformClick()
+            If es = 2 Then Assert.StartsWith("These boards are divided into 100 parts", f.porta_cons.Text)
             Dim t = tavole(es)
             For k = 1 To t.Item2
                 Dim celle = If(t.Item1, If(k = 1, l2_t, l3_t))
