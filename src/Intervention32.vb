@@ -147,7 +147,7 @@ Module Intervention32
 
                 Case Is > 1
 
-                    attiva.att_ass_l2({2, 5, 3, 4, 6, 1})
+                    attiva.att_ass_l2({3, 5, 6, 4, 2, 1})
 
             End Select
 
@@ -349,6 +349,7 @@ Module Intervention32
                     Dim x1 As Object = memorizza(, , , , , , , , , , , True)
 
                     If x1 = "inizio" Then
+                        scarica_es()
 
                         '*********** Parte di spiegazione ************* 
                         Dim x1_1 As String = "Look at these strips and write on the labels next to them how much of the strip is colored (the first label has already been completed as an example)."
@@ -709,10 +710,10 @@ Module Intervention32
                         Dim x5 As Integer
                         Dim x9 As Integer
 
-                        ' This counts yellow cells in strips 1 to x2, reading l2_t in blocks of 10
-                        ' cells per strip starting at index 1. Cells after x2 * 10 are not read by
-                        ' this check.
-                        For a = 1 To x2 * 10
+                        ' This counts yellow cells in all six strips, reading l2_t in blocks of 10
+                        ' cells per strip starting at index 1, so cells after x2 * 10 are read
+                        ' too.
+                        For a = 1 To 6 * 10
 
                             If l2_t(a).BackColor = col1 Then x5 += 1
 
@@ -727,7 +728,7 @@ Module Intervention32
                         Next
 
                         ' Both counts must equal x3. x9 makes the chosen strip hold exactly x3
-                        ' yellow cells, and x5 makes every earlier strip hold none. For example,
+                        ' yellow cells, and x5 makes every other strip hold none. For example,
                         ' with x2 = 5 and x3 = 2, yellow cells 43, 47 and 3 give x9 = 2 and x5 =
                         ' 3, so the answer is wrong.
                         If x9 = x3 And x5 = x3 Then x4 = True
@@ -920,7 +921,7 @@ Module Intervention32
                         Dim x5 As Integer
                         Dim x9 As Integer
 
-                        For a = 1 To x2 * 10
+                        For a = 1 To 6 * 10
 
                             If l2_t(a).BackColor = col1 Then x5 += 1
 
