@@ -170,6 +170,7 @@ Module MultiplicationExercises2
                             n_passi = {1, 2, 3, 4}
                             fr_ris = 6
                             fc_ris = 5
+                            tri = 1
                             att_operaz(s1, r1, c1, ris, passi, n_passi, fr_ris, fc_ris, tri)
                         End If
                     Case Is > 1
