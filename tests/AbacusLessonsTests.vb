@@ -1,4 +1,4 @@
-' The abacus lessons (issue 10): 43, 44 and 51 done as a pupil does them, reading the screen: the
+' The abacus lessons: 43, 44 and 51 done as a pupil does them, reading the screen: the
 ' beads the instruction names dragged in equal shares into the lower abacuses, the bead it names
 ' clicked, the digits of the division typed where the cursor stands, the cards answered.
 Public Class AbacusLessonsTests

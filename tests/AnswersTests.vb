@@ -1,4 +1,4 @@
-' Answers in tags and on choice buttons (issue 7): lessons 11, 12, 14, 23, 30, 40, 50 and 60 from
+' Answers in tags and on choice buttons: lessons 11, 12, 14, 23, 30, 40, 50 and 60 from
 ' Start to End, as a pupil answers them: an answer is typed where the open tag has the cursor (over
 ' its selected dots, if it has any) and Enter pressed; a written expression is typed key by key; a
 ' choice is a click on its button.

@@ -1,4 +1,4 @@
-' The chart, the containers, the sets and the cards (issue 12): lessons 5, 19, 20, 35 and 45 opened
+' The chart, the containers, the sets and the cards: lessons 5, 19, 20, 35 and 45 opened
 ' as the lesson menu opens them and played from Start to End through the form's handlers, with one
 ' wrong answer each (a wrong column height, a wrong pour, a picture left out of its set, a wrong count).
 Public Class ChartsTests

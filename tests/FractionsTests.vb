@@ -1,4 +1,4 @@
-' Fractions and decimals (issue 11): lessons 31 to 34 from Start to End, as a pupil plays them:
+' Fractions and decimals: lessons 31 to 34 from Start to End, as a pupil plays them:
 ' strips and boards of prep_fraz coloured through the "f" actions that MainForm stores (and the
 ' "l2" presses of lesson 32), fractions read and written in tags, each with a wrong answer refused.
 Public Class FractionsTests

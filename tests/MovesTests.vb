@@ -1,4 +1,4 @@
-' Moving pictures and labels (issue 9): the lessons that have the pupil drag eggs into boxes,
+' Moving pictures and labels: the lessons that have the pupil drag eggs into boxes,
 ' draw them in boxes with clicks, or move sentences into a flowchart, each opened as the lesson menu
 ' opens it and played from Start to End through the form's own handlers.
 Public Class MovesTests
