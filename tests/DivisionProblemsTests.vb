@@ -2,7 +2,7 @@
 ' opens them and solved as a pupil solves them: the operation typed in its card, the division
 ' worked on the grid, the answer typed in the gap of its sentence, each character through the form's
 ' KeyPress handler, Enter through ok.
-Public Class NewProblemsTests
+Public Class DivisionProblemsTests
     Private Shared ReadOnly tasto As Reflection.MethodInfo =
         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 

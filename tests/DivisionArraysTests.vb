@@ -1,7 +1,7 @@
-' The array lessons written for issue 13: lesson 22 (ExerciseRunner8, sharing among the children's
+' The division lessons shown with arrays: lesson 22 (ExerciseRunner8, sharing among the children's
 ' rows) and lesson 42 (ExerciseForm, so many to each child, rows from the bottom), played from Start to
 ' End through the form's pointer handlers, as MovesTests plays lessons 21 and 41.
-Public Class NewArraysTests
+Public Class DivisionArraysTests
     ' The pupil presses the left button on picture c, carries it until its centre is on the centre of
     ' picture s, and releases it.
     Private Sub trascina(f As MainForm, c As Control, s As Control)
