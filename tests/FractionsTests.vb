@@ -1,4 +1,4 @@
-' Fractions and decimals (issue 11): lessons 31 to 34 from Start to End, as a pupil plays them:
+' Fractions and decimals: lessons 31 to 34 from Start to End, as a pupil plays them:
 ' strips and boards of prep_fraz coloured through the "f" actions that MainForm stores (and the
 ' "l2" presses of lesson 32), fractions read and written in tags, each with a wrong answer refused.
 Public Class FractionsTests
@@ -105,13 +105,19 @@ Public Class FractionsTests
                 invio(f)
                 Assert.Equal("99", f.punti.Text)
                 For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (altra - 1) * 10 + a, MouseButtons.Right) : Next
+                ' So are the right parts with one more coloured on the next strip.
+                For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (k - 1) * 10 + a) : Next
+                premi_l2(f, k * 10 + 1)
+                invio(f)
+                Assert.Equal("98", f.punti.Text)
+                premi_l2(f, k * 10 + 1, MouseButtons.Right)
             End If
             For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (k - 1) * 10 + a) : Next
             invio(f)
             Assert.Equal("Exact", f.esatt.Text)
         Next
         Assert.Equal("End", f.inizio.Text)
-        Assert.Equal("99", IO.File.ReadAllLines("voti.txt")(31))
+        Assert.Equal("98", IO.File.ReadAllLines("voti.txt")(31))
     End Sub
 
     ' Moves the pointer, the left button held, over cells primo to primo + quante - 1.
@@ -128,6 +134,7 @@ Public Class FractionsTests
         Dim risposte = {"", "", "", "10 100 greater left", "equal equal greater equal", "10 30 70", "1 4 6"}
         For es = 0 To 6
             f.inizio.PerformClick()
+            If es = 2 Then Assert.StartsWith("These boards are divided into 100 parts", f.porta_cons.Text)
             Dim t = tavole(es)
             For k = 1 To t.Item2
                 Dim celle = If(t.Item1, If(k = 1, l2_t, l3_t))
