@@ -105,14 +105,15 @@ Public Class FractionsTests
                 invio(f)
                 Assert.Equal("99", f.punti.Text)
                 For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (altra - 1) * 10 + a, MouseButtons.Right) : Next
+            End If
+            For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (k - 1) * 10 + a) : Next
+            If n = 1 Then
                 ' So are the right parts with one more coloured on the next strip.
-                For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (k - 1) * 10 + a) : Next
                 premi_l2(f, k * 10 + 1)
                 invio(f)
                 Assert.Equal("98", f.punti.Text)
                 premi_l2(f, k * 10 + 1, MouseButtons.Right)
             End If
-            For a = 1 To Val(t7_t(1).Text) : premi_l2(f, (k - 1) * 10 + a) : Next
             invio(f)
             Assert.Equal("Exact", f.esatt.Text)
         Next
