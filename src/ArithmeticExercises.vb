@@ -118,7 +118,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("-2", 1, True)
+                        att_scrivi_etich_t_3b("=5", 1, True)
 
 
                 End Select
@@ -223,7 +223,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("-2", 1, True)
+                        att_scrivi_etich_t_3b("+5", 1, True)
 
 
                 End Select
@@ -386,7 +386,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("7", 1, True)
+                        att_scrivi_etich_t_3b("8+", 1, True)
 
 
                 End Select
@@ -513,7 +513,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("7", 1, True)
+                        att_scrivi_etich_t_3b("4x", 1, True)
 
 
                 End Select
@@ -536,7 +536,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("6", 1, True)
+                        att_scrivi_etich_t_3b("5", 1, True)
 
 
                 End Select
@@ -559,7 +559,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("=14", 1, True)
+                        att_scrivi_etich_t_3b("=20", 1, True)
 
 
                 End Select
@@ -695,7 +695,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("7", 1, True)
+                        att_scrivi_etich_t_3b("4", 1, True)
 
 
                 End Select
@@ -720,7 +720,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("6", 1, True)
+                        att_scrivi_etich_t_3b("+6", 1, True)
 
 
                 End Select
@@ -834,7 +834,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("7", 1, True)
+                        att_scrivi_etich_t_3b("12", 1, True)
 
 
                 End Select
@@ -858,7 +858,7 @@ Module ArithmeticExercises
 
                     Case Is > 1
 
-                        att_scrivi_etich_t_3b("6", 1, True)
+                        att_scrivi_etich_t_3b("+6", 1, True)
 
 
                 End Select
